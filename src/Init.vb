@@ -1,0 +1,3 @@
+Module Init
+    Public ml As New MultiLanguage
+End Module

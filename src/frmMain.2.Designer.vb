@@ -1,0 +1,49 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cb_groupTP As ComboBox
+    Friend WithEvents lbl_groupLT As Label
+    Friend WithEvents cb_groupLT As ComboBox
+    Friend WithEvents MnudbbackupToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MnudbrestoreToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MnutipToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents mnudocuments As ToolStripMenuItem
+    Friend WithEvents mnuedit As ToolStripMenuItem
+    Friend WithEvents mnutpdocuments As ToolStripMenuItem
+    Friend WithEvents mnultdocuments As ToolStripMenuItem
+    Friend WithEvents MnubewegungenToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents mnubewbuchung As ToolStripMenuItem
+    Friend WithEvents mnubewedit As ToolStripMenuItem
+    Friend WithEvents mnubewdocuments As ToolStripMenuItem
+    Friend WithEvents mnuchainadd As ToolStripMenuItem
+    Friend WithEvents mnuchainerase As ToolStripMenuItem
+    Friend WithEvents webbest_menu As ToolStripMenuItem
+    Friend WithEvents ss_webbest As ToolStripStatusLabel
+    Friend WithEvents mnuextras As ToolStripMenuItem
+    Friend WithEvents MnuautosortToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MnudbvacuumToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MnuCreateDummyDataToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents mnudbrefresh As ToolStripMenuItem
+    Friend WithEvents mnuvalidateremove As ToolStripMenuItem
+    Friend WithEvents mnuvalidateadd As ToolStripMenuItem
+    Friend WithEvents mnubewvalidateadd As ToolStripMenuItem
+    Friend WithEvents mnubewvalidateremove As ToolStripMenuItem
+    Friend WithEvents cb_tpsaldofilter As CheckBox
+    Friend WithEvents ss_mobilebuchungen As ToolStripStatusLabel
+    Friend WithEvents ss_countdown As ToolStripStatusLabel
+    Friend WithEvents tmrHintDelay As Timer
+    Friend WithEvents MnumobileimportToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents MnuopenwvToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ss_wv As ToolStripStatusLabel
+    Friend WithEvents mnubeweditwv As ToolStripMenuItem
+    Friend WithEvents mnueditwv As ToolStripMenuItem
+    Friend WithEvents MnudbconnectnewToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents btnerasetpfilter As Button
+    Friend WithEvents btnerasetpgroupfilter As Button
+    Friend WithEvents btneraseltgroupfilter As Button
+    Friend WithEvents btneraseltfilter As Button
+    Friend WithEvents gb_maintp As GroupBox
+    Friend WithEvents flpKontoFIlter As FlowLayoutPanel
+    Friend WithEvents ss_sbautorefresh As ToolStripSplitButton
+    Friend WithEvents tmrDBrefresharrows As Timer
+End Class
