@@ -80,7 +80,7 @@ Public Class clsDBSQLite : Implements IDBSpecial
                     Err.Clear()
                 End Try
             End If
-            frmProgressbar.FillProgress(i, ExecArray.Length - 2, sUpdateString, frmMain)
+            frmProgressbar.FillProgress(i, ExecArray.Length - 2, sUpdateString, frmMain, False)
         Next
         cCommand.CommandText = "COMMIT TRANSACTION"
         cCommand.ExecuteNonQuery()
@@ -111,7 +111,7 @@ Public Class clsDBSQLite : Implements IDBSpecial
         End Try
     End Function
 
-    Public Function GetDataset(ByVal stm As String, Optional SubpressPostgreNestedLoops As Boolean = False) As Data.DataSet Implements IDBSpecial.GetDataset
+    Public Function GetDataset(ByVal stm As String, Optional SubpressPostgreNestedLoops As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As Data.DataSet Implements IDBSpecial.GetDataset
         Dim ds As New DataSet
         If stm = "" Then Return ds
         Try
@@ -119,6 +119,7 @@ Public Class clsDBSQLite : Implements IDBSpecial
             DBConnection.Open()
 
             Using da As New SQLiteDataAdapter(stm, constring)
+                AddParameters(da.SelectCommand, Params)
                 da.Fill(ds, "table")
             End Using
             DBConnection.Close()
@@ -138,7 +139,7 @@ Public Class clsDBSQLite : Implements IDBSpecial
         DBConnection.Close()
     End Sub
 
-    Public Function ExecuteNonQuery(ByVal stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional stayopen As Boolean = False, Optional isopen As Boolean = False) As Boolean Implements IDBSpecial.ExecuteNonQuery
+    Public Function ExecuteNonQuery(ByVal stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional stayopen As Boolean = False, Optional isopen As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As Boolean Implements IDBSpecial.ExecuteNonQuery
         If _IsDBReadOnly Then Return False
         Try
             Dim cm As Object
@@ -147,6 +148,7 @@ Public Class clsDBSQLite : Implements IDBSpecial
             With DBConnection
                 If Not isopen Then .Open()
                 cm = New SQLiteCommand(stm, DBConnection)
+                AddParameters(cm, Params)
                 returnvalue = cm.ExecuteNonQuery()
 
                 If Last_insert_key = 0 Then

@@ -94,12 +94,12 @@ Public Class clsDBPostgreSQL
         'try to create a new Database
         'by calling the masterdatabase
         Dim sConnString As String = ""
-        ' No Database entry here, so the server's default database is used. The target database
-        ' does not exist yet.
+        ' The target database does not exist yet, so this connects to the maintenance database.
         sConnString = "Host= " & sDBserver & ";"
         sConnString &= "Port= " & sDBport & ";"
         sConnString &= "Username= " & sDBusername & ";"
         sConnString &= "Password= " & sDBpassword & ";"
+        sConnString &= "Database= postgres;"
         Dim oConn As New NpgsqlConnection(sConnString)
 
         Dim cmd As New NpgsqlCommand
@@ -145,7 +145,7 @@ Public Class clsDBPostgreSQL
             Return sERR
         End Try
     End Function
-    Public Function GetDataset(stm As String, Optional SubpressPostgreNestedLoops As Boolean = False) As DataSet Implements IDBSpecial.GetDataset
+    Public Function GetDataset(stm As String, Optional SubpressPostgreNestedLoops As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As DataSet Implements IDBSpecial.GetDataset
         ' An empty statement gives an empty DataSet without touching the database.
         If stm = "" Then Return New DataSet()
         Try
@@ -158,6 +158,7 @@ Public Class clsDBPostgreSQL
                 stm = "SET enable_nestloop = false; " & stm & "; SET enable_nestloop = true;"
             End If
             Using da As New NpgsqlDataAdapter(stm, constring)
+                AddParameters(da.SelectCommand, Params)
                 ' The result is always named "table"; callers read it by that name.
                 da.Fill(ds, "table")
             End Using
@@ -192,7 +193,7 @@ Public Class clsDBPostgreSQL
     ''' The new key is looked up only when the caller passes 0; the default -1 skips it. isopen=True
     ''' means the caller already opened the connection. stayopen=True leaves it open.
     ''' </summary>
-    Public Function ExecuteNonQuery(stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional stayopen As Boolean = False, Optional isopen As Boolean = False) As Boolean Implements IDBSpecial.ExecuteNonQuery
+    Public Function ExecuteNonQuery(stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional stayopen As Boolean = False, Optional isopen As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As Boolean Implements IDBSpecial.ExecuteNonQuery
         Try
             Dim idbc As NpgsqlConnection = DBConnection
             If isopen = True Then
@@ -200,6 +201,7 @@ Public Class clsDBPostgreSQL
                 idbc.Open()
             End If
             Dim sqlcommand As Object = New NpgsqlCommand(stm, DBConnection)
+            AddParameters(sqlcommand, Params)
             Dim iNumAffectedRows As Long = sqlcommand.ExecuteNonQuery()
 
             'Und nun Lastkey ermitteln - soweit gewünscht bzw möglich

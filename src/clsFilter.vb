@@ -3,7 +3,7 @@ Public Class clsTransactionInfo
     Public Event CheckChange()
     Private sName As String
     Private sENUMName As String
-    Public eName As System.Enum
+    Public eName As Object
     Private bChecked As Boolean = False
 
     ''' <summary>

@@ -79,7 +79,7 @@ Public Class clsWebbestKontext
         ' AndAlso stops before CheckRight when there is no database or no user.
         Return Not IsNothing(Database) AndAlso
             Database.DBBenutzer IsNot Nothing AndAlso
-            CheckRight(rightGroups.Import, rights.Schreiben, False, "")
+            CheckRight(rightGroups.rightGroupTransaction, rights.rightCreate, False, "")
     End Function
 
     Public ReadOnly Property Auswahl() As IList(Of Long) Implements IVorschauKontext.Auswahl

@@ -11,7 +11,7 @@ Public Class frmAutoSort
     Private Sub frmAutoSort_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' userberechtigung überprüfen
-        If Not CheckRight(rightGroups.Tauschpartner_bearbeiten, rights.Run, True, "") Then Me.Close() : Exit Sub
+        If Not CheckRight(rightGroups.rightGroupTauschpartner, rights.rightEdit, True, "") Then Me.Close() : Exit Sub
 
         ' Sprache initialisieren
         ml.Language_Set(Me)

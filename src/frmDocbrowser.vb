@@ -6,7 +6,7 @@ Public Class frmDocBrowser
 
     Private Sub frmDocbrowser_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         'Berechtigung abfragen
-        If CheckRight(rightGroups.pk, rights.read, True, "") = False Then
+        If CheckRight(rightGroups.rightGroupDocuments, rights.rightAccess, True, "") = False Then
             ' Return stops the rest of Load after closing.
             Close()
             Return

@@ -7,7 +7,6 @@ Partial Public Class frmEinstellungenDB
     ''' </summary>
     Private NoCheckEvent As Boolean
     Public Const TVIS_STATEIMAGEMASK As Integer = &HF000
-    Public Const TVM_SETITEM As Integer = &H113F
 
     Private Sub btn_btnedituser_Click(sender As Object, e As EventArgs) Handles btnedituser.Click
         Dim _user As clsBenutzer

@@ -392,7 +392,7 @@ Partial Public Class frmEinstellungenDB
     End Sub
 
     Private Sub btnaddgroup_Click(sender As Object, e As EventArgs) Handles btnaddgroup.Click
-        If Not CheckRight(rightGroups.Groups, rights.canadd, True, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupGruppen, rights.rightCreate, True, "") Then Exit Sub
 
         Dim grd As New DataGridView
 
@@ -418,7 +418,7 @@ Partial Public Class frmEinstellungenDB
     Private Sub grdGroupTP_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdGroupTP.CellClick
         ' Header clicks report index -1.
         If e.ColumnIndex < 0 Or e.RowIndex < 0 Then Exit Sub
-        If Not CheckRight(rightGroups.Groups, rights.canchangedescribtions, False, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupGruppen, rights.rightEdit, False, "") Then Exit Sub
 
         If grdGroupTP.Columns(e.ColumnIndex).DataPropertyName = "name" Then
             grdGroupTP.BeginEdit(True)
@@ -445,7 +445,7 @@ Partial Public Class frmEinstellungenDB
     Private Sub grdGroupLT_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdGroupLT.CellClick
 
         If e.ColumnIndex < 0 Or e.RowIndex < 0 Then Exit Sub
-        If Not CheckRight(rightGroups.Groups, rights.canchangedescribtions, False, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupGruppen, rights.rightEdit, False, "") Then Exit Sub
 
 
         If grdGroupLT.Columns(e.ColumnIndex).DataPropertyName = "name" Then
@@ -522,7 +522,7 @@ Partial Public Class frmEinstellungenDB
 
     Private Sub btngrouping_Click(sender As Object, e As EventArgs) Handles btngrouping.Click
 
-        If Not CheckRight(rightGroups.Grouping, rights.causergroup, True, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupGruppenelemente, rights.rightAccess, True, "") Then Exit Sub
 
         Dim COLGroup As clsCOLGruppenAlsElemente = GetGridSpecificGroup()
         Dim grd As DataGridView = GetGridSpecificDataGrid()
@@ -554,7 +554,7 @@ Partial Public Class frmEinstellungenDB
     End Sub
 
     Private Sub btnkillgroup_Click(sender As Object, e As EventArgs) Handles btnkillgroup.Click
-        If Not CheckRight(rightGroups.Groups, rights.candelete, True, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupGruppen, rights.rightKill, True, "") Then Exit Sub
 
         Dim COLGroup As clsCOLGruppenelemete = GetGridSpecificGroup()
         Dim grd As DataGridView = GetGridSpecificDataGrid()

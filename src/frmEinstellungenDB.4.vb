@@ -4,7 +4,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmEinstellungenDB
     Inherits System.Windows.Forms.Form
 
-    Public Overridable Property tmpEinstellungen As clsEinstellungenDB
 
 #Region "Mobil"
 

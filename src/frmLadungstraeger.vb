@@ -71,7 +71,7 @@ Public Class frmLadungstraeger
     End Sub
 
     Private Sub btn_kill_Click(sender As Object, e As EventArgs) Handles btnkill.Click
-        If Not CheckRight(rightGroups.Ladungstraeger, rights.deleteEntry, True, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupPalett, rights.rightKill, True, "") Then Exit Sub
 
         If MessageBox.Show(ml.getML("message015"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
 
@@ -83,7 +83,7 @@ Public Class frmLadungstraeger
     End Sub
 
     Private Sub btngrouplt_Click(sender As Object, e As EventArgs) Handles btngrouplt.Click
-        If Not CheckRight(rightGroups.Gruppen, rights.groupingEntry, True, "") Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupGruppenelemente, rights.rightAccess, True, "") Then Exit Sub
 
         frmGruppen.InfoText = LT.kurzbez & vbCrLf & LT.bez1
         ' The group dialog edits a clone; LT.Groups is replaced only when it returns OK, so Cancel

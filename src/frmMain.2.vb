@@ -410,7 +410,7 @@ Partial Public Class frmMain
     Private Sub SplitContainer6_SizeChanged(sender As Object, e As EventArgs) Handles SplitContainer6.SizeChanged
         ' Each filter box ends 4 px left of its erase button. The main button stays 80 px narrower
         ' than the panel.
-        btnmakemain.Width = SplitContainer9.Panel1.Width - 80
+        btnmakemain.Width = SplitContainer9.Panel1.ClientSize.Width - 80
         tbFilterTP.Width = btnerasetpfilter.Left - tbFilterTP.Left - 4
         cb_groupTP.Width = btnerasetpgroupfilter.Left - cb_groupTP.Left - 4
         tbFilterLT.Width = btneraseltfilter.Left - tbFilterLT.Left - 4

@@ -115,7 +115,7 @@ Partial Public Class frmMain
         ' The active flag is only set when the user may view partner transactions, exactly one
         ' nonzero main key is set, the counterparts cover all partners, and no filter fields are
         ' set. Any other case passes False.
-        If CheckRight(rightGroups.TauschpartnerTransaktionen, rights.View) Then
+        If CheckRight(rightGroups.rightGroupStock, rights.rightAccess) Then
             If Database.mainkey.Count = 1 Then
                 If IsAuswertungGegenAlleTP(stmTP) = True And Database.mainkey(0) <> 0 Then
                     If Database.KontoFilter.GetFilterfelderSQL = "" Then

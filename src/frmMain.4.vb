@@ -96,8 +96,8 @@ Partial Public Class frmMain
         ' And binds tighter than Or, so the IsNumeric test belongs to the minvalue branch only; a
         ' Bestand cell is entered whatever it holds.
         If e.ColumnIndex = grdKontoSumme.Columns("Bestand").Index Or e.ColumnIndex = grdKontoSumme.Columns("minvalue").Index And IsNumeric(grdKontoSumme.Rows(e.RowIndex).Cells("Bestand").Value) Then
-            Dim rg As Integer = rightGroups.Bestand
-            Dim r As Integer = rights.kann_bearbeiten
+            Dim rg As Integer = rightGroups.rightGroupStock
+            Dim r As Integer = rights.rightEditCreate
             Dim check As Boolean = True
             Dim errmsg As String = ""
             If Not (CheckRight(rg, r, check, errmsg)) Then
@@ -504,8 +504,8 @@ Partial Public Class frmMain
             End If
         End If
 
-        Dim rg As Integer = rightGroups.Tauschpartner
-        Dim r As Integer = rights.kann_hinzufuegen
+        Dim rg As Integer = rightGroups.rightGroupTauschpartner
+        Dim r As Integer = rights.rightCreate
         Dim check As Boolean = True
         Dim errmsg As String = ""
         If Not (CheckRight(rg, r, check, errmsg)) Then

@@ -95,7 +95,7 @@ Public Class frmTauschpartner
     ''' <param name="e"></param>
     Private Sub btn_kill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnkill.Click
         ' The right is checked before the user is asked to confirm.
-        If Not CheckRight(rightGroups.Tauschpartner, rights.löschen, True, "") Then
+        If Not CheckRight(rightGroups.rightGroupTauschpartner, rights.rightKill, True, "") Then
             Exit Sub
         End If
         Dim answer As DialogResult = MessageBox.Show(Init.ml.getML("message014"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -119,7 +119,7 @@ Public Class frmTauschpartner
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub btngrouptp_Click(sender As Object, e As EventArgs) Handles btngrouptp.Click
-        If Not CheckRight(rightGroups.Gruppen, rights.bearbeiten, True, "") Then
+        If Not CheckRight(rightGroups.rightGroupGruppenelemente, rights.rightAccess, True, "") Then
             Exit Sub
         End If
         frmGruppen.InfoText = TP.kurzbez & vbNewLine & TP.bez1

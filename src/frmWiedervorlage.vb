@@ -96,7 +96,7 @@ Public Class frmWiedervorlage
         If IsNothing(Database) Then Exit Sub
 
         'Rechte checken
-        If Not (CheckRight(rightGroups.Buchungen, rights.bwedit, True, "")) Then
+        If Not (CheckRight(rightGroups.rightGroupTransaction, rights.rightEditKill, True, "")) Then
             Exit Sub
         End If
 

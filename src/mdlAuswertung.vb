@@ -180,7 +180,7 @@ Module mdlAuswertung
             If Not Editmode Then
                 If WithPreview Then
                     Dim PreviewBtns As FastReport.PreviewButtons
-                    PreviewBtns = IIf(Allgemein.Licence.IsVersionLight() = False And CheckRight(rightGroups.Listen, rights.Drucken, False, ""), FastReport.PreviewButtons.All, FastReport.PreviewButtons.All - FastReport.PreviewButtons.Edit)
+                    PreviewBtns = IIf(Allgemein.Licence.IsVersionLight() = False And CheckRight(rightGroups.rightGroupAnalysis, rights.rightEditCreate, False, ""), FastReport.PreviewButtons.All, FastReport.PreviewButtons.All - FastReport.PreviewButtons.Edit)
 
                     Dim sett As New FastReport.EnvironmentSettings
                     sett.PreviewSettings.Buttons = PreviewBtns
