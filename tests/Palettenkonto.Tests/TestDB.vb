@@ -34,3 +34,32 @@ Public Module TestDB
         Return If(Environment.GetEnvironmentVariable("PKTO_PG" & Name), DefaultValue)
     End Function
 End Module
+
+''' <summary>
+''' Answers the program's modal dialogs from a timer: the handler gets each open modal form and
+''' returns True once it has answered it.
+''' </summary>
+Public Class DialogAnswerer
+    Implements IDisposable
+    Private ReadOnly t As New Timer With {.Interval = 100}
+
+    Public Sub New(ByVal Handler As Func(Of Form, Boolean))
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Modal AndAlso f.Visible Then Handler(f)
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Public Shared Sub Login(ByVal f As Form, ByVal Name As String, ByVal Kennwort As String)
+        f.Controls("tbName").Text = Name
+        f.Controls("tbKennwort").Text = Kennwort
+        DirectCast(f.Controls("btnOK"), Button).PerformClick()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        t.Stop()
+        t.Dispose()
+    End Sub
+End Class

@@ -1,0 +1,139 @@
+Imports System.IO
+
+''' <summary>
+''' Create, connect, log in, back up, restore, vacuum and refresh on SQLite and PostgreSQL.
+''' </summary>
+Public Class DatenbankTests
+
+    Private Shared Function AddPartner(ByVal Kurzbez As String) As Integer
+        Dim tp As New clsTauschpartner With {.kurzbez = Kurzbez}
+        Assert.True(tp.Update())
+        Return tp.key
+    End Function
+
+    Private Shared Function PartnerCount() As Integer
+        Return Database.DBSpecial.GetDataset("SELECT COUNT(*) FROM tauschpartner", False).Tables("table").Rows(0)(0)
+    End Function
+
+    <Fact>
+    Public Sub SQLite_Login_RefusedAndAccepted()
+        Dim file As String = ConnectNewSQLite()
+        Assert.Equal(0, Database.DBBenutzer.key)
+        Database.SystemSet("benutzersteuerung", "1")
+        Database.SystemSet("adminkennwort", CodeString("chef123", True, False, True))
+        Dim user As New clsBenutzer(0, "Lager", "lager1")
+        Assert.True(user.Update())
+
+        ' A wrong password is refused with a message; cancelling the second try ends the login.
+        Dim tries As Integer = 0
+        Using New DialogAnswerer(Function(f)
+                                     If f.Controls.ContainsKey("tbKennwort") Then
+                                         tries += 1
+                                         If tries = 1 Then DialogAnswerer.Login(f, "lager", "falsch") Else f.Close()
+                                     Else
+                                         f.Close()
+                                     End If
+                                     Return True
+                                 End Function)
+            Assert.False(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file, "", "", "", "", True))
+        End Using
+        Assert.Equal(2, tries)
+        Assert.Null(Database)
+
+        Using New DialogAnswerer(Function(f)
+                                     DialogAnswerer.Login(f, "LAGER", "lager1")
+                                     Return True
+                                 End Function)
+            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file, "", "", "", "", True))
+        End Using
+        Assert.Equal(user.key, Database.DBBenutzer.key)
+
+        Using New DialogAnswerer(Function(f)
+                                     DialogAnswerer.Login(f, "", "chef123")
+                                     Return True
+                                 End Function)
+            Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file, "", "", "", "", True))
+        End Using
+        Assert.True(Database.DBBenutzer.IsAdmin)
+    End Sub
+
+    <Fact>
+    Public Sub SQLite_SeatTaken_IsRefused()
+        Dim file As String = ConnectNewSQLite()
+        Database.ClientID = Database.ConnectionAdd()
+        ' The light licence has one desktop seat: a second client waits in frmExpiredLicence.
+        Using New DialogAnswerer(Function(f)
+                                     If TypeOf f Is frmExpiredLicence Then f.Close()
+                                     Return True
+                                 End Function)
+            Assert.False(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file, "", "", "", "", True))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SQLite_Backup_Restore_Vacuum_Refresh()
+        Dim file As String = ConnectNewSQLite()
+        AddPartner("A")
+        Dim backup As String = file & ".backup"
+        Assert.True(BackupDatabase(backup))
+        AddPartner("B")
+        Assert.Equal(2, PartnerCount())
+
+        Dim entry As String = CurrentDBEntry()
+        Database = Nothing
+        Assert.True(RestoreDatabase(entry, backup))
+        Assert.True(ConnectToRecentDB(entry, True))
+        Assert.Equal(1, PartnerCount())
+
+        ' Vacuum removes orphans, refresh keeps the data of an existing schema.
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO bewegungen (bewegungen_kopf_key, lt_key, tp1_lt, tp2_lt) VALUES (999, 1, 1, 0)")
+        Database.ServiceRun()
+        Assert.Equal(0, Database.DBSpecial.GetDataset("SELECT COUNT(*) FROM bewegungen", False).Tables("table").Rows(0)(0))
+        Dim log As String = ""
+        Assert.True(Database.DBSpecial.DBRefresh(log))
+        Assert.Equal("", log)
+        Assert.Equal(1, PartnerCount())
+    End Sub
+
+    <Fact>
+    Public Sub SQLite_RecentDatabases_AndAutoconnect()
+        Dim file As String = ConnectNewSQLite()
+        SaveAutoconnect()
+        AddRecentDB()
+        Assert.Equal(CurrentDBEntry(), GetRecentDBs()(0))
+        Database = Nothing
+        Assert.True(Autoconnect())
+        Assert.Equal(file, Database.DBName)
+    End Sub
+
+    <Fact>
+    Public Sub PostgreSQL_Create_Connect_Backup_Restore_Vacuum_Refresh()
+        InitLanguage()
+        Dim name As String = "pkto_test_" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim host As String = PGSetting("HOST", "127.0.0.1"), port As String = PGSetting("PORT", "5432")
+        Dim user As String = PGSetting("USER", "pkto"), pw As String = PGSetting("PASSWORD", "pkto")
+        Dim log As String = ""
+        ' The light licence refuses PostgreSQL in ConnectToDatabase, so the test builds the database object itself.
+        Assert.True(New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, host, port, user, pw).DBSpecial.DBCreate(log))
+        Assert.Equal("", log)
+        Database = New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, host, port, user, pw)
+        Assert.Equal("", Database.DBSpecial.TestConnection())
+        Database.LoadSystemSettings()
+        Database.DBBenutzer = Login()
+        Database.InitDB()
+        AddPartner("A")
+
+        Dim backup As String = Path.Combine(Folder, name & ".backup")
+        Directory.CreateDirectory(Folder)
+        Assert.True(BackupDatabase(backup))
+        AddPartner("B")
+        Dim entry As String = CurrentDBEntry()
+        Assert.True(RestoreDatabase(entry, backup))
+        Assert.Equal(1, PartnerCount())
+
+        Database.ServiceRun()
+        Assert.True(Database.DBSpecial.DBRefresh(log))
+        Assert.Equal(1, PartnerCount())
+        Database = Nothing
+    End Sub
+End Class
