@@ -778,4 +778,401 @@ Partial Public Class frmMain
 
 #End Region
 
+#Region "Tauschpartner und Ladungsträger"
+
+    Private Sub btnTauschpartnerNew_Click(sender As Object, e As EventArgs) Handles btnTauschpartnerNew.Click, mnutpadd.Click
+        Tauschpartner_New()
+    End Sub
+
+    ''' <summary>
+    ''' Bearbeitet den gewählten Tauschpartner; er bleibt gesperrt, solange der Dialog offen ist.
+    ''' </summary>
+    Private Sub Tauschpartner_Edit(sender As Object, e As EventArgs) Handles btnTauschpartnerEdit.Click, mnutpedit.Click
+        Dim key As Integer = GetEditKey(grdTauschpartner, rightGroups.rightGroupTauschpartner)
+        If key = 0 Then Exit Sub
+        frmTauschpartner.TP = New clsTauschpartnerWithGroup
+        If Not frmTauschpartner.TP.Load(key) Then
+            MessageBox.Show(ml.getML("message023"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf frmTauschpartner.TP.lock Then
+            MessageBox.Show(Me, ml.getML("message017"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf Not frmTauschpartner.TP.Locking(True) Then
+            MessageBox.Show(ml.getML("message018"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            frmTauschpartner.ShowDialog(Me)
+            frmTauschpartner.TP.Locking(False)
+            RefreshAll(key)
+        End If
+        frmTauschpartner.TP = Nothing
+        frmTauschpartner = Nothing
+    End Sub
+
+    Private Sub btnLadungstraegerNew_Click(sender As Object, e As EventArgs) Handles btnLadungstraegerNew.Click, mnultadd.Click
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        If Database.DBSpecial.ISDBReadOnly Then MessageBox.Show(ml.getML("message066"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning) : Exit Sub
+        If Not CheckRight(rightGroups.rightGroupPalett, rights.rightCreate) Then Exit Sub
+
+        frmLadungstraeger.LT = New clsLadungstraegerWithGroup
+        frmLadungstraeger.ShowDialog(Me)
+        If frmLadungstraeger.LT.key <> 0 Then
+            Database.CheckDBchangeState(False)
+            RefreshAll(0, frmLadungstraeger.LT.key)
+        End If
+        frmLadungstraeger.LT = Nothing
+        frmLadungstraeger = Nothing
+    End Sub
+
+    Private Sub Ladungstraeger_Edit(sender As Object, e As EventArgs) Handles btnLadungstraegerEdit.Click, mnultedit.Click
+        Dim key As Integer = GetEditKey(grdLadungstraeger, rightGroups.rightGroupPalett)
+        If key = 0 Then Exit Sub
+        frmLadungstraeger.LT = New clsLadungstraegerWithGroup
+        If Not frmLadungstraeger.LT.Load(key) Then
+            MessageBox.Show(ml.getML("message023"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf frmLadungstraeger.LT.lock Then
+            MessageBox.Show(Me, ml.getML("message017"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf Not frmLadungstraeger.LT.Locking(True) Then
+            MessageBox.Show(ml.getML("message018"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            frmLadungstraeger.ShowDialog(Me)
+            frmLadungstraeger.LT.Locking(False)
+            RefreshAll(0, key)
+        End If
+        frmLadungstraeger.LT = Nothing
+        frmLadungstraeger = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Der Schlüssel der aktuellen Zeile, wenn eine Datenbank offen und beschreibbar ist und das
+    ''' Recht zum Bearbeiten besteht; sonst 0.
+    ''' </summary>
+    Private Function GetEditKey(ByVal grid As DataGridView, ByVal RightGroup As rightGroups) As Integer
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Return 0
+        If Database.DBSpecial.ISDBReadOnly Then MessageBox.Show(ml.getML("message066"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning) : Return 0
+        If Not CheckRight(RightGroup, rights.rightEdit) Then Return 0
+        Return GetSelectedKeys(grid, True, "key")
+    End Function
+
+    Private Sub mnutpdocuments_Click(sender As Object, e As EventArgs) Handles mnutpdocuments.Click
+        ShowDocuments(EnumDoctype.tp, GetSelectedKeys(grdTauschpartner, True, "key"))
+    End Sub
+
+    Private Sub mnultdocuments_Click(sender As Object, e As EventArgs) Handles mnultdocuments.Click
+        ShowDocuments(EnumDoctype.lt, GetSelectedKeys(grdLadungstraeger, True, "key"))
+    End Sub
+
+    Private Sub ShowDocuments(ByVal DocType As EnumDoctype, ByVal Key As Integer)
+        If IsNothing(Database) Or Key = 0 Then Exit Sub
+        Dim fdb As New frmDocBrowser
+        fdb.DocType = DocType
+        fdb.DocKey = Key
+        fdb.Show()
+    End Sub
+
+    ''' <summary>
+    ''' Die gewählten Tauschpartner werden das Hauptkonto.
+    ''' </summary>
+    Private Sub btnmakemain_Click(sender As Object, e As EventArgs) Handles btnmakemain.Click
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        If Database.DBBenutzer.LockedTPKey > 0 Then Exit Sub
+        Dim keys As List(Of Integer) = GetSelectedKeys(grdTauschpartner, "key")
+        If keys.Count = 0 Then Exit Sub
+        Database.mainkey = keys
+        RefreshAll()
+    End Sub
+
+    ''' <summary>
+    ''' Der Standard-Hauptpartner (frmTauschpartner) wird das Hauptkonto.
+    ''' </summary>
+    Private Sub btnmakestandardmain_Click(sender As Object, e As EventArgs) Handles btnmakestandardmain.Click
+        If IsNothing(Database) Then Exit Sub
+        If Database.DBBenutzer.LockedTPKey > 0 Or Database.standardmainkey = 0 Then Exit Sub
+        Database.mainkey = New List(Of Integer) From {Database.standardmainkey}
+        RefreshAll()
+    End Sub
+
+    Private Sub btnerasetpfilter_Click(sender As Object, e As EventArgs) Handles btnerasetpfilter.Click
+        tbFilterTP.Clear()
+    End Sub
+
+    Private Sub btnerasetpgroupfilter_Click(sender As Object, e As EventArgs) Handles btnerasetpgroupfilter.Click
+        If cb_groupTP.Items.Count > 0 Then cb_groupTP.SelectedIndex = 0
+    End Sub
+
+    Private Sub btneraseltfilter_Click(sender As Object, e As EventArgs) Handles btneraseltfilter.Click
+        tbFilterLT.Clear()
+    End Sub
+
+    Private Sub btneraseltgroupfilter_Click(sender As Object, e As EventArgs) Handles btneraseltgroupfilter.Click
+        If cb_groupLT.Items.Count > 0 Then cb_groupLT.SelectedIndex = 0
+    End Sub
+
+    Private Sub mnuchainadd_Click(sender As Object, e As EventArgs) Handles mnuchainadd.Click
+        If IsNothing(Database) Then Exit Sub
+        SetChainTP(True)
+    End Sub
+
+    Private Sub mnuchainerase_Click(sender As Object, e As EventArgs) Handles mnuchainerase.Click
+        If IsNothing(Database) Then Exit Sub
+        SetChainTP(False)
+    End Sub
+
+#End Region
+
+#Region "Buchen"
+
+    ''' <summary>
+    ''' Mit Umschalt wird der gewählte Partner Kettenpartner, mit Strg wird die Kette gelöst,
+    ''' sonst wird gebucht.
+    ''' </summary>
+    Private Sub btntransact_Click(sender As Object, e As EventArgs) Handles btntransact.Click
+        If IsNothing(Database) Then Exit Sub
+        If (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then
+            SetChainTP(True)
+        ElseIf (Control.ModifierKeys And Keys.Control) = Keys.Control Then
+            SetChainTP(False)
+        Else
+            Buchung_New()
+        End If
+    End Sub
+
+    Private Sub mnubewbuchung_Click(sender As Object, e As EventArgs) Handles mnubewbuchung.Click
+        Buchung_New()
+    End Sub
+
+    ''' <summary>
+    ''' Neue Buchung zwischen dem Hauptkonto und dem gewählten Tauschpartner; mit Kettenpartner
+    ''' folgt die Buchung zwischen Hauptkonto und Kettenpartner.
+    ''' </summary>
+    Private Sub Buchung_New()
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        If Database.DBSpecial.ISDBReadOnly Then MessageBox.Show(ml.getML("message066"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning) : Exit Sub
+        If Not CheckRight(rightGroups.rightGroupTransaction, rights.rightCreate) Then Exit Sub
+        Dim tp As List(Of Integer) = GetSelectedKeys(grdTauschpartner, "key")
+        If Database.mainkey.Count <> 1 OrElse Database.mainkey(0) = 0 OrElse tp.Count <> 1 OrElse tp(0) = Database.mainkey(0) Then
+            MessageBox.Show(ml.getML("message041"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
+        Dim ohneZeit As Boolean = Database.SettingsGetString("BuchungOhneZeit") = "1"
+        frmBuchung.buchung(0) = New clsBuchung(Database.mainkey(0), tp(0), Now, ohneZeit)
+        If Database.ChainKey <> 0 And Database.ChainKey <> tp(0) Then frmBuchung.buchung(1) = New clsBuchung(Database.mainkey(0), Database.ChainKey, Now, ohneZeit)
+        frmBuchung.ShowDialog(Me)
+        Dim kopf_key As Integer = frmBuchung.buchung(0).kopf_key
+        If frmBuchung.BuchungDone Then RefreshAll(0, 0, Nothing, 0)
+        If frmBuchung.OpenDocumentAfterClose Then ShowDocuments(EnumDoctype.bewegungen, kopf_key)
+        frmBuchung.buchung = Nothing
+        frmBuchung = Nothing
+    End Sub
+
+    Private Sub mnubewedit_Click(sender As Object, e As EventArgs) Handles mnubewedit.Click
+        Buchung_Edit()
+    End Sub
+
+    ''' <summary>
+    ''' Bearbeiten im Zeilenmenü gilt dem Grid, das es geöffnet hat.
+    ''' </summary>
+    Private Sub mnuedit_Click(sender As Object, e As EventArgs) Handles mnuedit.Click
+        If cmnu_grid2.Tag Is grdKonto Then
+            Buchung_Edit()
+        ElseIf cmnu_grid2.Tag Is grdTauschpartner Then
+            Tauschpartner_Edit(sender, e)
+        ElseIf cmnu_grid2.Tag Is grdLadungstraeger Then
+            Ladungstraeger_Edit(sender, e)
+        End If
+    End Sub
+
+    Private Sub mnueditwv_Click(sender As Object, e As EventArgs) Handles mnubeweditwv.Click, mnueditwv.Click
+        EditWiedervorlage()
+    End Sub
+
+    Private Sub MnuopenwvToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MnuopenwvToolStripMenuItem.Click
+        If IsNothing(Database) Then Exit Sub
+        frmWiedervorlage.ShowDialog(Me)
+        frmWiedervorlage = Nothing
+    End Sub
+
+    Private Sub mnubewdocuments_Click(sender As Object, e As EventArgs) Handles mnubewdocuments.Click
+        ShowDocuments(EnumDoctype.bewegungen, GetSelectedKeys(grdKonto, True, "kopf_key"))
+    End Sub
+
+    Private Sub mnudocuments_Click(sender As Object, e As EventArgs) Handles mnudocuments.Click
+        If cmnu_grid2.Tag Is grdKonto Then
+            ShowDocuments(EnumDoctype.bewegungen, GetSelectedKeys(grdKonto, True, "kopf_key"))
+        ElseIf cmnu_grid2.Tag Is grdTauschpartner Then
+            ShowDocuments(EnumDoctype.tp, GetSelectedKeys(grdTauschpartner, True, "key"))
+        ElseIf cmnu_grid2.Tag Is grdLadungstraeger Then
+            ShowDocuments(EnumDoctype.lt, GetSelectedKeys(grdLadungstraeger, True, "key"))
+        End If
+    End Sub
+
+    Private Sub mnuvalidateadd_Click(sender As Object, e As EventArgs) Handles mnubewvalidateadd.Click, mnuvalidateadd.Click
+        If IsNothing(Database) Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupValidate, rights.rightCreate) Then Exit Sub
+        Dim keys As List(Of Integer) = GetSelectedKeys(grdKonto, "key")
+        If keys.Count = 0 Then Exit Sub
+        frmValidate.valid = New clsValidate
+        frmValidate.bewegung_keys = keys
+        frmValidate.ShowDialog(Me)
+        frmValidate = Nothing
+        RefreshAll(0, 0, keys, 0)
+    End Sub
+
+    Private Sub mnuvalidateremove_Click(sender As Object, e As EventArgs) Handles mnubewvalidateremove.Click, mnuvalidateremove.Click
+        If IsNothing(Database) Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupValidate, rights.rightKill) Then Exit Sub
+        If Not IsValidatedBewegungInSelection() Then Exit Sub
+        Dim keys As List(Of Integer) = GetSelectedKeys(grdKonto, "key")
+        ' A new clsValidate has key 0, which removes the validation.
+        Call New clsValidate().ValidateBewegungen(keys)
+        RefreshAll(0, 0, keys, 0)
+    End Sub
+
+    ''' <summary>
+    ''' Hebt die Sperre der gewählten Zeilen des Grids auf, das das Zeilenmenü geöffnet hat.
+    ''' </summary>
+    Private Sub mnuunlock_Click(sender As Object, e As EventArgs) Handles mnuunlock.Click
+        If IsNothing(Database) Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupDBlocking, rights.rightAccess) Then Exit Sub
+        If cmnu_grid2.Tag Is grdKonto Then
+            Database.LockRecord("bewegungen_kopf", GetSelectedKeys(grdKonto, "kopf_key").Distinct.ToList, False)
+        ElseIf cmnu_grid2.Tag Is grdTauschpartner Then
+            Database.LockRecord("tauschpartner", GetSelectedKeys(grdTauschpartner, "key"), False)
+        ElseIf cmnu_grid2.Tag Is grdLadungstraeger Then
+            Database.LockRecord("ladungstraeger", GetSelectedKeys(grdLadungstraeger, "key"), False)
+        End If
+        RefreshAll()
+    End Sub
+
+    Private Sub MnumobileimportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MnumobileimportToolStripMenuItem.Click
+        If IsNothing(Database) Then Exit Sub
+        If Not CheckRight(rightGroups.rightGroupMobileImport, rights.rightAccess) Then Exit Sub
+        Dim imported As Long = 0
+        If Not ImportMobileBuchungen(imported) Then
+            MessageBox.Show(ml.getML("message044"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            OpenMobileLog()
+        Else
+            MessageBox.Show(ml.getML("message045", imported), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
+        Database.RefreshCountMobileBuchungen()
+        RefreshStatusBar()
+        RefreshAll()
+    End Sub
+
+#End Region
+
+#Region "Auswertungen"
+
+    Private Sub CallanalysisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CallanalysisToolStripMenuItem.Click
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        Auswertung(False, False, IIf(UseLastReport, LastUsedReport, ""))
+    End Sub
+
+    Private Sub EditanalysisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditanalysisToolStripMenuItem.Click
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        Auswertung(True, False)
+    End Sub
+
+    Private Sub CreateanalysisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CreateanalysisToolStripMenuItem.Click
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        Auswertung(True, True)
+    End Sub
+
+    Private Sub SeperatetpToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SeperatetpToolStripMenuItem.Click
+        SeperateTPforReport = SeperatetpToolStripMenuItem.Checked
+    End Sub
+
+    Private Sub DefaultanalysisToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DefaultanalysisToolStripMenuItem.Click
+        UseLastReport = DefaultanalysisToolStripMenuItem.Checked
+    End Sub
+
+    ''' <summary>
+    ''' Das Ziel der Auswertung je Benutzer (Setting analymode), das Auswertung liest: Druck,
+    ''' Vorschau, E-Mail oder E-Mail über Outlook.
+    ''' </summary>
+    Private Sub TargetanalysisToolStripMenuItem_DropDownOpening(sender As Object, e As EventArgs) Handles TargetanalysisToolStripMenuItem.DropDownOpening
+        TargetanalysisToolStripMenuItem.DropDownItems.Clear()
+        If IsNothing(Database) Then Exit Sub
+        Dim mode As String = Database.SettingsGetString("analymode|benutzerkey_" & Database.DBBenutzer.key)
+        For Each m As String In {"analymode_print", "analymode_preview", "analymode_email", "analymode_email_office"}
+            Dim item As New ToolStripMenuItem(ml.getML(m)) With {.Name = m, .Checked = (m = mode Or (m = "analymode_print" And Not mode.StartsWith("analymode_")))}
+            AddHandler item.Click, Sub(s, a) Database.SystemSet("analymode|benutzerkey_" & Database.DBBenutzer.key, DirectCast(s, ToolStripMenuItem).Name)
+            TargetanalysisToolStripMenuItem.DropDownItems.Add(item)
+        Next
+    End Sub
+
+    Private Sub MnuautosortToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MnuautosortToolStripMenuItem.Click
+        If IsNothing(Database) Then MessageBox.Show(ml.getML("message054"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        If frmAutoSort.IsAutoSortOpen Then
+            frmAutoSort.BringAutoSortToFront()
+        Else
+            Call New frmAutoSort().Show()
+        End If
+    End Sub
+
+#End Region
+
+#Region "Webbestätigungen und Plug-ins"
+
+    ''' <summary>
+    ''' Webbestätigungen gibt es nur mit PostgreSQL; sonst erklärt frmWebbestInfo den Weg dahin.
+    ''' </summary>
+    Private Sub webbest_menu_Click(sender As Object, e As EventArgs) Handles webbest_menu.Click
+        If IsNothing(Database) Then Exit Sub
+        If Database.DBType <> clsDatenbank.DBTypes.PostgreSQL Then
+            Using info As New frmWebbestInfo(True)
+                info.ShowDialog(Me)
+            End Using
+        Else
+            Using kontext As New clsWebbestKontext(AddressOf BelegOeffnen)
+                PktoImport.Vorschau.ImportVorschau.Zeige(kontext, Me)
+            End Using
+        End If
+        WebbestZaehlerJetzt()
+    End Sub
+
+    Private Sub MnuloadpluginToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MnuloadpluginToolStripMenuItem.Click
+        Using dlg As New OpenFileDialog With {.Filter = "Plug-in (*.dll)|*.dll|*.*|*.*"}
+            If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+            If LoadPlugins(dlg.FileName) = 0 Then
+                MessageBox.Show(ml.getML("message046", dlg.FileName), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Lädt die Klassen einer Assembly, die den Plug-in-Vertrag erfüllen, als Einträge unter
+    ''' Erweiterungen. Gibt ihre Zahl zurück; 0 für eine Datei ohne Plug-in.
+    ''' </summary>
+    Friend Function LoadPlugins(ByVal File As String) As Integer
+        Dim count As Integer = 0
+        Try
+            For Each t As Type In Reflection.Assembly.LoadFrom(File).GetTypes()
+                If GetType(Norbenex.ImportPluginInterface.IImportPlugin).IsAssignableFrom(t) AndAlso t.IsClass AndAlso Not t.IsAbstract Then
+                    Dim plugin As Norbenex.ImportPluginInterface.IImportPlugin = Activator.CreateInstance(t)
+                    Dim item As New ToolStripMenuItem(plugin.Name) With {.Tag = plugin}
+                    AddHandler item.Click, AddressOf Plugin_Click
+                    MnuPluginToolStripMenuItem.DropDownItems.Add(item)
+                    count += 1
+                End If
+            Next
+        Catch
+            Return 0
+        End Try
+        Return count
+    End Function
+
+    Private Sub Plugin_Click(sender As Object, e As EventArgs)
+        If IsNothing(Database) Then Exit Sub
+        If Database.DBType <> clsDatenbank.DBTypes.PostgreSQL Then
+            Using info As New frmWebbestInfo(True)
+                info.ShowDialog(Me)
+            End Using
+            Exit Sub
+        End If
+        Using kontext As New clsWebbestKontext(AddressOf BelegOeffnen)
+            DirectCast(DirectCast(sender, ToolStripMenuItem).Tag, Norbenex.ImportPluginInterface.IImportPlugin).Starte(kontext, Me)
+        End Using
+    End Sub
+
+#End Region
+
 End Class
