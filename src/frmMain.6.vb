@@ -365,8 +365,15 @@ Partial Public Class frmMain
 
     Private Sub cb_groupLT_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cb_groupLT.SelectedIndexChanged
         If IsNothing(Database) Then Exit Sub
-        RefreshLT(, GetSelectedKeys(grdLadungstraeger, True, "key"))
-        RefreshTransactions(Nothing, 0)
+        If Licence.IsVersionLight Then
+            MessageBox.Show(ml.getML("message060"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            RemoveHandler cb_groupLT.SelectedIndexChanged, AddressOf cb_groupLT_SelectedIndexChanged
+            cb_groupLT.SelectedIndex = 0
+            AddHandler cb_groupLT.SelectedIndexChanged, AddressOf cb_groupLT_SelectedIndexChanged
+        Else
+            RefreshLT(, GetSelectedKeys(grdLadungstraeger, True, "key"))
+            RefreshTransactions(Nothing, 0)
+        End If
     End Sub
 
     Private Sub cb_groupLT_DropDown(sender As Object, e As EventArgs) Handles cb_groupLT.DropDown

@@ -220,7 +220,7 @@ Module mdlMobile
             System.IO.Directory.CreateDirectory(FullImageDir)
 
             'Save image
-            ximg.Save(FullImageDir & imgname, ImageCodec, myEncoderParameters)
+            ximg.Save(System.IO.Path.Combine(DocPath, "transaction", Buchung.kopf_key.ToString, imgname), ImageCodec, myEncoderParameters)
 
             counter += 1
 

@@ -15,6 +15,8 @@ Public Class FrmMainTests
         Dim settings = Palettenkonto_v3.My.MySettings.Default
         settings.DBAutoconnect = True
 
+        ' A fresh window, as at the program's start.
+        Palettenkonto_v3.My.MyProject.Forms.frmMain.Close()
         Dim main As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
         main.Show()
         ' Shown comes through the message loop after Load.

@@ -28,6 +28,33 @@ Public Module TestDB
     End Function
 
     ''' <summary>
+    ''' The program's main window, shown and started, connected to a new SQLite database.
+    ''' </summary>
+    Public Function OpenMain() As frmMain
+        Dim main As frmMain = Palettenkonto_v3.My.MyProject.Forms.frmMain
+        If Not main.Visible Then
+            Dim shown As Boolean = False
+            AddHandler main.Shown, Sub() shown = True
+            main.Show()
+            Do Until shown
+                Application.DoEvents()
+            Loop
+        End If
+        main.SetDBStatus(False)
+        ConnectNewSQLite()
+        main.SetDBStatus(True)
+        Return main
+    End Function
+
+    Public Sub Pump(Optional ByVal Milliseconds As Integer = 700)
+        Dim sw As Stopwatch = Stopwatch.StartNew
+        Do While sw.ElapsedMilliseconds < Milliseconds
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    ''' <summary>
     ''' The PostgreSQL server .ci/run starts; PKTO_PG* point the tests at another one.
     ''' </summary>
     Public Function PGSetting(ByVal Name As String, ByVal DefaultValue As String) As String

@@ -1,0 +1,98 @@
+
+''' <summary>
+''' Partners and load carriers through their dialogs' save paths, seen on the main window.
+''' </summary>
+Public Class PartnerTests
+
+    ''' <summary>
+    ''' Fills the partner dialog as a user would and presses OK; the refused case answers the message.
+    ''' </summary>
+    Private Shared Function SavePartner(ByVal Key As Integer, ByVal Kurzbez As String, ByVal Bez1 As String, Optional ByVal Inaktiv As Boolean = False) As Integer
+        Dim f As frmTauschpartner = Palettenkonto_v3.My.MyProject.Forms.frmTauschpartner
+        f.TP = New clsTauschpartnerWithGroup
+        If Key <> 0 Then f.TP.Load(Key)
+        f.Show()
+        f.tbkurzbez.Text = Kurzbez
+        f.tbbez1.Text = Bez1
+        f.cb_inactive.Checked = Inaktiv
+        Using New DialogAnswerer(Function(d)
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            f.btnok.PerformClick()
+        End Using
+        Dim saved As Integer = f.TP.key
+        f.Close()
+        Return saved
+    End Function
+
+    Private Shared Function Names(ByVal grid As DataGridView) As String
+        Return String.Join(",", grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("kurzbez").Value.ToString).OrderBy(Function(n) n))
+    End Function
+
+    <Fact>
+    Public Sub Partners_NewEditFilterMainAndChain()
+        Dim main As frmMain = OpenMain()
+        ' An empty short name is refused where the dialog checks it.
+        Assert.Equal(0, SavePartner(0, "", "Kunde Ost"))
+        Dim kunde As Integer = SavePartner(0, "KUNDE", "Kunde Ost")
+        Dim lieferant As Integer = SavePartner(0, "LIEF", "Lieferant Süd", True)
+        Assert.NotEqual(0, kunde)
+        Assert.Equal(kunde, SavePartner(kunde, "KUNDE-O", "Kunde Ost"))
+        main.RefreshAll(kunde)
+        ' Only active partners by default.
+        Assert.Equal("KUNDE-O", Names(main.grdTauschpartner))
+
+        main.cb_tpstatus.CheckState = CheckState.Indeterminate
+        Assert.Equal("KUNDE-O,LIEF", Names(main.grdTauschpartner))
+        main.cb_tpstatus.CheckState = CheckState.Unchecked
+        Assert.Equal("LIEF", Names(main.grdTauschpartner))
+        main.cb_tpstatus.CheckState = CheckState.Indeterminate
+        main.tbFilterTP.Text = "kun"
+        Pump()
+        Assert.Equal("KUNDE-O", Names(main.grdTauschpartner))
+        main.btnerasetpfilter.PerformClick()
+        Pump()
+        Assert.Equal("KUNDE-O,LIEF", Names(main.grdTauschpartner))
+
+        ' The selected partner becomes the main account, another one the chain partner.
+        main.RefreshAll(kunde)
+        main.btnmakemain.PerformClick()
+        Assert.Equal(kunde, Database.mainkey(0))
+        Assert.Equal("KUNDE-O", main.btnmakemain.Text)
+        main.RefreshAll(lieferant)
+        main.mnuchainadd.PerformClick()
+        Assert.Equal(lieferant, Database.ChainKey)
+        main.mnuchainerase.PerformClick()
+        Assert.Equal(0, Database.ChainKey)
+        main.btnerasemain.PerformClick()
+        Assert.Equal(0, Database.mainkey(0))
+    End Sub
+
+    <Fact>
+    Public Sub Carriers_NewEditAndFilter()
+        Dim main As frmMain = OpenMain()
+        Dim f As frmLadungstraeger = Palettenkonto_v3.My.MyProject.Forms.frmLadungstraeger
+        f.LT = New clsLadungstraegerWithGroup
+        f.Show()
+        f.tbkurzbez.Text = "EUR"
+        f.tbbez1.Text = "Europalette"
+        f.btnok.PerformClick()
+        Dim eur As Integer = f.LT.key
+        Assert.NotEqual(0, eur)
+        Dim box As New clsLadungstraegerWithGroup With {.kurzbez = "GIT", .bez1 = "Gitterbox"}
+        box.Update()
+
+        main.RefreshAll(0, eur)
+        Assert.Equal("EUR,GIT", Names(main.grdLadungstraeger))
+        main.tbFilterLT.Text = "gi"
+        Pump()
+        Assert.Equal("GIT", Names(main.grdLadungstraeger))
+        main.btneraseltfilter.PerformClick()
+        Pump()
+        main.cb_ltstatus.CheckState = CheckState.Unchecked
+        Assert.Equal("", Names(main.grdLadungstraeger))
+        main.cb_ltstatus.CheckState = CheckState.Checked
+        Assert.Equal("EUR,GIT", Names(main.grdLadungstraeger))
+    End Sub
+End Class
