@@ -955,7 +955,7 @@ Partial Public Class frmMain
         If Not CheckRight(rightGroups.rightGroupTransaction, rights.rightCreate) Then Exit Sub
         Dim tp As List(Of Integer) = GetSelectedKeys(grdTauschpartner, "key")
         If Database.mainkey.Count <> 1 OrElse Database.mainkey(0) = 0 OrElse tp.Count <> 1 OrElse tp(0) = Database.mainkey(0) Then
-            MessageBox.Show(ml.getML("message041"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show(ml.getML("message047"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
 
