@@ -482,7 +482,16 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub BelegOeffnen(ByVal kopf_key As Long)
         frmBuchung.buchung(0) = New clsBuchung("", Date.MinValue)
-        If frmBuchung.buchung(0).Load(kopf_key) Then frmBuchung.ShowDialog(Me)
+        If Not frmBuchung.buchung(0).Load(kopf_key) Then
+            MessageBox.Show(ml.getML("message023"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf frmBuchung.buchung(0).lock Then
+            MessageBox.Show(Me, ml.getML("message017"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf Not frmBuchung.buchung(0).Locking(True) Then
+            MessageBox.Show(ml.getML("message018"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            frmBuchung.ShowDialog(Me)
+            frmBuchung.buchung(0).Locking(False)
+        End If
         frmBuchung = Nothing
         RefreshAll()
     End Sub

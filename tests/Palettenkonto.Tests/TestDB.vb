@@ -18,6 +18,10 @@ Public Module TestDB
     ''' </summary>
     Public Function ConnectNewSQLite(Optional ByVal Name As String = "") As String
         InitLanguage()
+        ' An open main window of an earlier test lets its database go first, as the program does.
+        For Each main As frmMain In Application.OpenForms.OfType(Of frmMain).ToList
+            main.SetDBStatus(False)
+        Next
         Directory.CreateDirectory(Folder)
         Dim file As String = Path.Combine(Folder, If(Name = "", Guid.NewGuid.ToString("N"), Name) & ".db")
         Dim log As String = ""
