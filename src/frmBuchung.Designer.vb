@@ -200,6 +200,7 @@ Partial Class frmBuchung
         'FlowLayoutPanel2
         '
         Me.FlowLayoutPanel2.AutoSize = True
+        Me.FlowLayoutPanel2.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
         Me.FlowLayoutPanel2.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.FlowLayoutPanel2.Controls.Add(Me.gb_buchungsinfo)
         Me.FlowLayoutPanel2.Controls.Add(Me.gb_bewegungen)

@@ -197,7 +197,6 @@ Partial Public Class frmMain
         Dim img As Image = New Bitmap(My.Resources.transaction_button_1, size, size)
         If Not IsNothing(Database) AndAlso Database.ChainKey <> 0 Then img = GenerateOverlayImage(img, My.Resources.chain, 100, 100)
         btntransact.Image = img
-        btntransact.Enabled = Not IsNothing(Database)
     End Sub
 
     ''' <summary>
