@@ -48,7 +48,7 @@ Public Class SetupListFromTabControl
                     .Columns(I).Width = 15
                 ElseIf .Columns(I).DataPropertyName = "BackgroundImage" Then
                     .Columns(I).DisplayIndex = 0
-                    .Columns(I).Width = 3
+                    .Columns(I).Width = 5
                 ElseIf .Columns(I).DataPropertyName = "Tag" Then
                     TagColumn = I
                     .Columns(I).Visible = False
@@ -78,7 +78,7 @@ Public Class SetupListFromTabControl
         End With
 
         ' Needs at least one visible row; otherwise FirstDisplayedCell is Nothing.
-        lstEinstellungen.FirstDisplayedCell.Selected = True
+        If lstEinstellungen.FirstDisplayedCell IsNot Nothing Then lstEinstellungen.FirstDisplayedCell.Selected = True
         AddHandler lstEinstellungen.SelectionChanged, AddressOf lstEinstellungen_SelectionChanged
     End Sub
 

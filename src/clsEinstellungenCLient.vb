@@ -20,8 +20,8 @@ Public Class clsEinstellungenCLient
             Return _bDoubleClickSelectsMainkey
         End Get
         Set(value As Boolean)
+            If _bDoubleClickSelectsMainkey <> value Then _bChanged = True
             _bDoubleClickSelectsMainkey = value
-            _bChanged = True
         End Set
     End Property
 
@@ -34,7 +34,7 @@ Public Class clsEinstellungenCLient
             If _eDBType = DBType Then Return True Else Return False
         End Get
         Set(value As Boolean)
-            If value = True Then
+            If value = True And _eDBType <> DBType Then
                 _eDBType = DBType
                 _bChanged = True
             End If
@@ -80,8 +80,8 @@ Public Class clsEinstellungenCLient
             Return _sReportPath
         End Get
         Set(value As String)
+            If _sReportPath <> value Then _bChanged = True
             _sReportPath = value
-            _bChanged = True
         End Set
     End Property
     Public Property standardTBeleg As String
@@ -89,8 +89,8 @@ Public Class clsEinstellungenCLient
             Return _sStandardTBeleg
         End Get
         Set(value As String)
+            If _sStandardTBeleg <> value Then _bChanged = True
             _sStandardTBeleg = value
-            _bChanged = True
         End Set
     End Property
     Public Property standardQRCodeBeleg As String
@@ -98,8 +98,8 @@ Public Class clsEinstellungenCLient
             Return _sStandardQRCodeBeleg
         End Get
         Set(value As String)
+            If _sStandardQRCodeBeleg <> value Then _bChanged = True
             _sStandardQRCodeBeleg = value
-            _bChanged = True
         End Set
     End Property
     Public Property GSexe As String
@@ -107,8 +107,8 @@ Public Class clsEinstellungenCLient
             Return _sGSexe
         End Get
         Set(value As String)
+            If _sGSexe <> value Then _bChanged = True
             _sGSexe = value
-            _bChanged = True
         End Set
     End Property
     Public Property Language As String
@@ -128,8 +128,8 @@ Public Class clsEinstellungenCLient
             Return _bdbautoconnect
         End Get
         Set(value As Boolean)
+            If _bdbautoconnect <> value Then _bChanged = True
             _bdbautoconnect = value
-            _bChanged = True
         End Set
     End Property
     Public Property Changed As Boolean

@@ -479,7 +479,7 @@ Public Class frmAutoSort
 
         Application.DoEvents()
 
-        Dim destination As String = Path.GetDirectoryName(File) & "\" & Path.GetFileNameWithoutExtension(File)
+        Dim destination As String = Path.Combine(Path.GetDirectoryName(File), Path.GetFileNameWithoutExtension(File))
         ' The %04d pattern makes page 1 "<name>_page_0001.png" next to the PDF, which matches
         ' Format(ppf, "0000") below. Pages are rendered at 150 dpi.
         Dim ghostArgs As String = "-q -dQUIET -dSAFER -dBATCH -dNOPAUSE -dNOPROMPT -dMaxBitmap=500000000 -dAlignToPixels=0 -dGridFitTT=2 -sDEVICE=pngalpha -dTextAlphaBits=4 -dGraphicsAlphaBits=4 -r150x150 -sOutputFile=" & ControlChars.Quote & destination & "_page_%04d.png" & ControlChars.Quote & " -f" & ControlChars.Quote & File & ControlChars.Quote

@@ -29,6 +29,7 @@ Partial Class frmDocBrowser
         Me.btnexplore = New System.Windows.Forms.Button()
         Me.SplitContainer3 = New System.Windows.Forms.SplitContainer()
         Me.WebBrowser1 = New System.Windows.Forms.WebBrowser()
+        Me.lst_docs = New System.Windows.Forms.ListBox()
         Me.cbkillonadd = New System.Windows.Forms.CheckBox()
         Me.btnadddoc = New System.Windows.Forms.Button()
         Me.btnqr2clpbrg = New System.Windows.Forms.Button()
@@ -120,6 +121,7 @@ Partial Class frmDocBrowser
         'SplitContainer3.Panel1
         '
         Me.SplitContainer3.Panel1.Controls.Add(Me.WebBrowser1)
+        Me.SplitContainer3.Panel1.Controls.Add(Me.lst_docs)
         Me.SplitContainer3.Panel1.Padding = New System.Windows.Forms.Padding(5)
         '
         'SplitContainer3.Panel2
@@ -143,6 +145,17 @@ Partial Class frmDocBrowser
         Me.WebBrowser1.Size = New System.Drawing.Size(565, 289)
         Me.WebBrowser1.TabIndex = 1
         Me.WebBrowser1.Url = New System.Uri("", System.UriKind.Relative)
+        '
+        'lst_docs
+        '
+        Me.lst_docs.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lst_docs.IntegralHeight = False
+        Me.lst_docs.Location = New System.Drawing.Point(5, 5)
+        Me.lst_docs.Name = "lst_docs"
+        Me.lst_docs.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.lst_docs.Size = New System.Drawing.Size(565, 289)
+        Me.lst_docs.TabIndex = 7
+        Me.lst_docs.Visible = False
         '
         'cbkillonadd
         '
@@ -226,6 +239,7 @@ Partial Class frmDocBrowser
     Friend WithEvents btnexplore As Button
     Friend WithEvents tb_DocPath As TextBox
     Friend WithEvents WebBrowser1 As WebBrowser
+    Friend WithEvents lst_docs As ListBox
     Friend WithEvents SplitContainer2 As SplitContainer
     Friend WithEvents SplitContainer3 As SplitContainer
     Friend WithEvents btntagqr2doc As Button

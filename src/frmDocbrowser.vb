@@ -68,6 +68,7 @@ Public Class frmDocBrowser
 
             'doppelte Slashes entfernen
             DocPath = RemoveMultiplePathSlashes(DocPath)
+            DocPath = DocPath.Replace("\"c, IO.Path.DirectorySeparatorChar)
 
             'verzeichnis anlegen
             IO.Directory.CreateDirectory(DocPath)
@@ -78,11 +79,49 @@ Public Class frmDocBrowser
     End Sub
 
     Private Sub frmDocBrowser_Shown(sender As Object, e As EventArgs) Handles Me.Shown
-        WebBrowser1.Navigate(DocPath)
+        'Monos WebBrowser zeigt keine Ordner an, dort listet lst_docs die Dateien
+        If IsNothing(Type.GetType("Mono.Runtime")) Then
+            WebBrowser1.Navigate(DocPath)
+        Else
+            WebBrowser1.Visible = False
+            lst_docs.Visible = True
+            FillDocList()
+        End If
+    End Sub
+
+    Private Sub FillDocList()
+        lst_docs.Items.Clear()
+        For Each Datei As String In IO.Directory.GetFiles(DocPath)
+            lst_docs.Items.Add(IO.Path.GetFileName(Datei))
+        Next
+    End Sub
+
+    'Doppelklick öffnet das Dokument, Entf löscht die markierten Dokumente
+    Private Sub lst_docs_DoubleClick(sender As Object, e As EventArgs) Handles lst_docs.DoubleClick
+        If IsNothing(lst_docs.SelectedItem) Then Exit Sub
+        OpenDoc(IO.Path.Combine(DocPath, lst_docs.SelectedItem))
+    End Sub
+
+    Private Sub lst_docs_KeyDown(sender As Object, e As KeyEventArgs) Handles lst_docs.KeyDown
+        If e.KeyCode <> Keys.Delete Or lst_docs.SelectedItems.Count = 0 Then Exit Sub
+        If MessageBox.Show(ML.getML("deletedocuments"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
+        For Each Datei As String In lst_docs.SelectedItems
+            IO.File.Delete(IO.Path.Combine(DocPath, Datei))
+        Next
+        FillDocList()
     End Sub
 
     Private Sub btnexplore_Click(sender As Object, e As EventArgs) Handles btnexplore.Click
-        Process.Start(DocPath)
+        OpenDoc(DocPath)
+    End Sub
+
+    'Monos Process.Start findet xdg-open nicht selbst, dort wird es direkt aufgerufen
+    Private Sub OpenDoc(ByVal Pfad As String)
+        If IsNothing(Type.GetType("Mono.Runtime")) Then
+            Process.Start(Pfad)
+        Else
+            Process.Start("xdg-open", ControlChars.Quote & Pfad & ControlChars.Quote)
+        End If
     End Sub
 
     Private Sub btntagqr2doc_Click(sender As Object, e As EventArgs) Handles btntagqr2doc.Click
@@ -167,7 +206,7 @@ Public Class frmDocBrowser
         dlg.Multiselect = True
         dlg.ShowDialog()
 
-        If dlg.FileNames(0) = "" Then
+        If dlg.FileNames.Length = 0 Then
             Return
         End If
 
@@ -189,6 +228,6 @@ Public Class frmDocBrowser
         Next
 
         ' Reload the listing so the imported files appear.
-        WebBrowser1.Refresh()
+        If lst_docs.Visible Then FillDocList() Else WebBrowser1.Refresh()
     End Sub
 End Class

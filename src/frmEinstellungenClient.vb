@@ -351,7 +351,7 @@ Partial Public Class frmEinstellungenClient
 
         Dim ofd As OpenFileDialog = New OpenFileDialog
         ofd.FileName = ""
-        ofd.Filter = "Ghostscript-EXE (gswin64c.exe;gswin32c.exe)|gswin64c.exe;gswin32c.exe"
+        ofd.Filter = "Ghostscript-EXE (gswin64c.exe;gswin32c.exe;gs)|gswin64c.exe;gswin32c.exe;gs"
         ofd.ShowDialog()
         Dim GSfile As String = ofd.FileName
         If GSfile = "" Then Exit Sub

@@ -338,17 +338,17 @@ Partial Public Class frmMain
 
         HelpProvider1.HelpNamespace = My.Application.Info.DirectoryPath & "\Das Palettenkonto Hilfe.chm"
 
-        ' "NEW" (any case) in a stored path means no path has been chosen yet, and it is replaced
+        ' "NEW" (any case) or an empty stored path means no path has been chosen yet, and it is replaced
         ' with the common application data folder.
-        If My.Settings.analyspath.ToUpper = "NEW" Then
+        If My.Settings.analyspath.ToUpper = "NEW" Or My.Settings.analyspath = "" Then
             My.Settings.analyspath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Palettenkonto_v3"
             My.Settings.Save()
         End If
-        If My.Settings.standardtbeleg.ToUpper = "NEW" Then
+        If My.Settings.standardtbeleg.ToUpper = "NEW" Or My.Settings.standardtbeleg = "" Then
             My.Settings.standardtbeleg = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Palettenkonto_v3\Tauschbeleg.frx"
             My.Settings.Save()
         End If
-        If My.Settings.qrcodebeleg.ToUpper = "NEW" Then
+        If My.Settings.qrcodebeleg.ToUpper = "NEW" Or My.Settings.qrcodebeleg = "" Then
             My.Settings.qrcodebeleg = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\Palettenkonto_v3\QR-Code.frx"
             My.Settings.Save()
         End If
