@@ -96,6 +96,9 @@ Partial Public Class frmMain
         End Select
         cb_tpsaldofilter.Text = String.Format(ml.getML("tpsaldofilter") & "{0}", txt)
         If IsNothing(Database) Then Exit Sub
+        For Each cb As CheckBox In flpKontoFIlter.Controls.OfType(Of CheckBox)
+            cb.Text = clsFilter.GetFieldName([Enum].Parse(GetType(FilterFelder), cb.Name.Substring("cbFilter_".Length)))
+        Next
         TagGroupbox("tauschpartner")
         TagGroupbox("ladungstraeger")
         TagGroupbox("konto")
