@@ -504,9 +504,10 @@ Public Class clsEinstellungenDB
 
         sTemp = Database.SettingsGetString("AutonumField")
         If System.Enum.IsDefined(GetType(AutonumFields), sTemp) Then
-            cAutonumField = New clsTransactionInfo(System.Enum.Parse(GetType(AutonumFields), sTemp), "")
+            ' The entry of colAutonumfields itself, so the dialog's combo box shows it.
+            cAutonumField = colAutonumfields.Find(Function(f) f.ENUMName = sTemp)
         Else
-            cAutonumField = New clsTransactionInfo(AutonumFields.inactive, "")
+            cAutonumField = colAutonumfields(AutonumFields.inactive)
         End If
 
         sAutonumMask = Database.SettingsGetString("AutonumMask")
@@ -524,7 +525,9 @@ Public Class clsEinstellungenDB
 
         Dim TempTrans As clsTransactionInfo
 
-        ' Each call appends a full set of entries. None of the three lists is cleared here.
+        ' Filled on the first Load only: the dialog's list boxes keep these entries, and a reload
+        ' after UpdateAll finds them as saved.
+        If colTransactionInfosForDoublecheck.Count = 0 Then
         For Each CheckEnum As Object In System.Enum.GetValues(GetType(TransactionInfoFields))
             TempTrans = New clsTransactionInfo(CheckEnum, "DoublecheckFields")
             ' A check change in any of these entries marks the whole settings object as changed.
@@ -546,6 +549,7 @@ Public Class clsEinstellungenDB
             colTransactionInfosForChainTransaction.Add(TempTrans)
 
         Next
+        End If
 
         ' Assigning to these WithEvents fields hooks their DataHasChanged to ChangeSetup, and
         ' drops any earlier instance's handlers.

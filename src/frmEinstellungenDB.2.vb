@@ -32,6 +32,8 @@ Partial Public Class frmEinstellungenDB
         frmBenutzerAdd.Benutzer.Email = _user.Email
 
         frmBenutzerAdd.ShowDialog()
+        ' After Cancel a new user would keep -1 and never be inserted.
+        If _user.key = -1 Then _user.key = 0
         ' Resets the default form instance, so the next use starts with a fresh dialog.
         frmBenutzerAdd = Nothing
     End Sub
@@ -302,7 +304,8 @@ Partial Public Class frmEinstellungenDB
         ' The state image index sits in bits 12 to 15 of the item state, so index 2 becomes
         ' &H2000. Index 0 removes the state image, which hides the checkbox of that node.
         tvi.state = index << 12
-        SendMessage(node.TreeView.Handle, TVM_SETITEM, IntPtr.Zero, tvi)
+        ' Off Windows User32 is only a stub; the nodes then keep their checkboxes.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then SendMessage(node.TreeView.Handle, TVM_SETITEM, IntPtr.Zero, tvi)
     End Sub
     Private Sub TV_NodeMouseDoubleClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles tvBenutzer.NodeMouseDoubleClick, tvGruppen.NodeMouseDoubleClick
         ' The allow-all and forbid-all nodes act on their siblings, that is, on every right below
@@ -405,7 +408,8 @@ Partial Public Class frmEinstellungenDB
         NoCheckEvent = False
     End Sub
     Private Sub tvGruppen_AfterCheck(ByVal sender As Object, e As TreeViewEventArgs) Handles tvGruppen.AfterCheck
-        If NoCheckEvent Then Exit Sub
+        ' Only the rights (level 2) are settings; without SendMessage the other nodes show checkboxes too.
+        If NoCheckEvent Or e.Node.Level <> 2 Then Exit Sub
         For Each _group As clsBenutzergruppe In tmpEinstellungen.MyBenutzergruppe.BenutzerGruppe.List
             ' Only leaf nodes reach this with a checkbox, so Parent is the category and
             ' Parent.Parent is the group node, whose Name holds the group key. A change is passed
@@ -487,7 +491,7 @@ Partial Public Class frmEinstellungenDB
 
     End Sub
     Private Sub tvBenutzer_AfterCheck(ByVal sender As Object, e As TreeViewEventArgs) Handles tvBenutzer.AfterCheck
-        If NoCheckEvent Then Exit Sub
+        If NoCheckEvent Or e.Node.Level <> 2 Then Exit Sub
         For Each _user As clsBenutzer In tmpEinstellungen.MyBenutzer.Benutzer.List
             ' Parent is the category node and Parent.Parent is the user node, whose Name holds the
             ' user key. Both key and name must match.

@@ -125,6 +125,13 @@ Partial Public Class frmEinstellungenDB
 
     End Sub
 
+    ''' <summary>
+    ''' Mono's binding of SelectedItem never writes back, so the choice is set here.
+    ''' </summary>
+    Private Sub cb_numfield_SelectionChangeCommitted(sender As Object, e As EventArgs) Handles cb_numfield.SelectionChangeCommitted
+        tmpEinstellungen.AutonumberField = cb_numfield.SelectedItem
+    End Sub
+
     Private Sub btnnunlocknextnum_Click(sender As Object, e As EventArgs) Handles btnunlocknextnum.Click
         ' The default button is No (Button2), so pressing Enter does not unlock the number.
         Dim result As DialogResult = MessageBox.Show(ml.getML("message032"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)

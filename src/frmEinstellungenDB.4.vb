@@ -152,7 +152,8 @@ Partial Public Class frmEinstellungenDB
 
 
         Dim dt As New BindingSource
-        dt.DataSource = orderedList
+        ' A list: Mono's BindingSource resets the enumerator, which LINQ's ordering does not support.
+        dt.DataSource = orderedList.ToList
 
         With grdMobileUser
             .EditMode = DataGridViewEditMode.EditProgrammatically
@@ -407,6 +408,7 @@ Partial Public Class frmEinstellungenDB
     End Function
 
     Private Sub RefreshEraseInfo(sender As Object, e As EventArgs) Handles dtparchdate.ValueChanged
+        RefreshEraseInfo()
     End Sub
 
     Private Sub cb_makearchive_CheckedChanged(sender As Object, e As EventArgs) _

@@ -1471,7 +1471,6 @@ Partial Class frmEinstellungenDB
         '_tauschpartner
         '
         Me._tauschpartner.Controls.Add(Me.grdTrashTauschpartner)
-        Me._tauschpartner.ImageKey = "(Keine)"
         Me._tauschpartner.Location = New System.Drawing.Point(4, 22)
         Me._tauschpartner.Name = "_tauschpartner"
         Me._tauschpartner.Padding = New System.Windows.Forms.Padding(3)
@@ -1493,7 +1492,6 @@ Partial Class frmEinstellungenDB
         '_ladungstraeger
         '
         Me._ladungstraeger.Controls.Add(Me.grdTrashLadungstraeger)
-        Me._ladungstraeger.ImageKey = "(Keine)"
         Me._ladungstraeger.Location = New System.Drawing.Point(4, 22)
         Me._ladungstraeger.Name = "_ladungstraeger"
         Me._ladungstraeger.Padding = New System.Windows.Forms.Padding(3)
@@ -1702,7 +1700,6 @@ Partial Class frmEinstellungenDB
         '_tauschpartnergroup
         '
         Me._tauschpartnergroup.Controls.Add(Me.grdGroupTP)
-        Me._tauschpartnergroup.ImageKey = "(Keine)"
         Me._tauschpartnergroup.Location = New System.Drawing.Point(4, 22)
         Me._tauschpartnergroup.Name = "_tauschpartnergroup"
         Me._tauschpartnergroup.Padding = New System.Windows.Forms.Padding(3)
@@ -1724,7 +1721,6 @@ Partial Class frmEinstellungenDB
         '_palettgroup
         '
         Me._palettgroup.Controls.Add(Me.grdGroupLT)
-        Me._palettgroup.ImageKey = "(Keine)"
         Me._palettgroup.Location = New System.Drawing.Point(4, 22)
         Me._palettgroup.Name = "_palettgroup"
         Me._palettgroup.Padding = New System.Windows.Forms.Padding(3)

@@ -13,7 +13,7 @@ Partial Public Class frmEinstellungenDB
 
 #Region "Form"
 
-    Private Sub frmEinstellungen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmEinstellungen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The handler casts its sender to Form, so it must only be attached to a form's Load
         ' event; the wait cursor is set on that sender and reset at the end of this method.
@@ -243,12 +243,14 @@ Partial Public Class frmEinstellungenDB
         Call mdlDataGridHelper.SetGridHandlers(True, grdTrashLadungstraeger)
         Call mdlDataGridHelper.SetGridHandlers(True, grdTrashTauschpartner)
 
+        ' Mono's bindings write each value back as they are added; nothing has changed yet.
+        tmpEinstellungen.Changed = False
         sended.Cursor = Cursors.Arrow
 
     End Sub
 
 
-    Private Sub frmEinstellungen_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmEinstellungen_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' CloseWithOk decides between saving and discarding. It is set by the OK and exit buttons
         ' before Close.
@@ -305,6 +307,8 @@ Partial Public Class frmEinstellungenDB
         Dim usr As clsBenutzer = GetSelectedUser()
 
         FillUserTreeView(If(IsNothing(usr), "", usr.benutzername))
+        ' New groups have their keys now; the group nodes carry the key in Name.
+        FillGroupTreeView()
 
     End Sub
 
@@ -482,6 +486,7 @@ Partial Public Class frmEinstellungenDB
                 'call reload to set Them changed-flag of tmpEinstellungen to false
                 Call Me.tmpEinstellungen.Load()
                 Call grdGroups_Fill()
+                FillGroupTreeView()
             Else
                 Return False
             End If
@@ -517,6 +522,7 @@ Partial Public Class frmEinstellungenDB
         frmBenutzerGruppeAdd.Benutzergruppe.Groupname = grp.Groupname
         frmBenutzerGruppeAdd.Benutzergruppe.Key = grp.Key
         frmBenutzerGruppeAdd.ShowDialog()
+        If grp.Key = -1 Then grp.Key = 0
         My.Forms.frmBenutzerGruppeAdd = Nothing
 
     End Sub
@@ -610,6 +616,7 @@ Partial Public Class frmEinstellungenDB
                 Call grdGroups_Fill()
                 Dim usr As clsBenutzer = GetSelectedUser()
                 FillUserTreeView(If(IsNothing(usr), "", usr.benutzername))
+                FillGroupTreeView()
             Else
                 Return False
             End If

@@ -46,7 +46,7 @@ Public Class frmTPchange
 #Region "Selektierte Buchung"
    Private Sub grdBuchungTP_Fill(Optional ByVal CurrentKey As Integer = 0)
       If IsNothing(grdBuchungTP) Then Exit Sub
-      grdBuchungTP.DataSource = vbNull
+      grdBuchungTP.DataSource = Nothing
 
       If IsNothing(Database) Then Exit Sub
 

@@ -24,7 +24,7 @@ Public Class frmUserlist
     End Sub
 
     Private Sub grdUserlist_Fill()
-        grdUserlist.DataSource = vbNull
+        grdUserlist.DataSource = Nothing
 
         If IsNothing(Database) Then Exit Sub
 

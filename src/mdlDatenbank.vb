@@ -294,6 +294,7 @@ Public Module mdlDatenbank
     ''' vorgetragen, mit InfoText als Text.
     ''' </summary>
     Public Function CompressTransactions(ByVal UntilDate As Date, ByVal Consolidate As Boolean, ByVal InfoText As String, ByVal Owner As Form) As Boolean
+        Dim inTransaction As Boolean = False
         Try
             Dim vortraege As New Dictionary(Of String, clsBuchung)
             If Consolidate Then
@@ -310,6 +311,7 @@ Public Module mdlDatenbank
             End If
 
             Database.Transaction(True)
+            inTransaction = True
             Database.KillBuchungen(UntilDate, True)
             Database.CleanVerwaisteDaten(True)
             For Each b As clsBuchung In vortraege.Values
@@ -321,6 +323,7 @@ Public Module mdlDatenbank
             Database.Transaction(False)
             Return True
         Catch
+            If inTransaction Then Database.Transaction(False, True)
             Return False
         End Try
     End Function

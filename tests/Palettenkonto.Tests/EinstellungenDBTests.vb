@@ -1,0 +1,165 @@
+Imports System.IO
+
+''' <summary>
+''' The database settings dialog's jobs through clsEinstellungenDB, the user and group collections,
+''' the trash and the archive functions (the dialog itself sits behind the light licence).
+''' </summary>
+Public Class EinstellungenDBTests
+
+    Private Shared Function NewPartner(ByVal Kurzbez As String) As Integer
+        Dim tp As New clsTauschpartner With {.kurzbez = Kurzbez, .bez1 = Kurzbez}
+        Assert.True(tp.Update())
+        Return tp.key
+    End Function
+
+    Private Shared Function Loaded() As clsEinstellungenDB
+        Dim s As New clsEinstellungenDB
+        s.Load()
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub Settings_SavedAndReadBack()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.BuchungOhneZeit = True
+        s.userfield_name(2) = "Lieferschein"
+        s.Userfield_FillType(2) = clsEinstellungenDB.UserfieldFillTypes.Userlist
+        s.DBPort = 9871
+        s.colTransactionInfosForDoublecheck(0).Checked = True
+        s.AutonumberField = s.colAutonumfields(clsEinstellungenDB.AutonumFields.belegnr)
+        Assert.True(s.Changed)
+        s.UpdateAll()
+
+        Dim r As clsEinstellungenDB = Loaded()
+        Assert.True(r.BuchungOhneZeit)
+        Assert.Equal("Lieferschein", r.userfield_name(2))
+        Assert.Equal(clsEinstellungenDB.UserfieldFillTypes.Userlist, r(2))
+        Assert.Equal(9871, r.DBPort)
+        Assert.True(r.colTransactionInfosForDoublecheck(0).Checked)
+        ' The combo box of the dialog lists colAutonumfields and selects the very entry.
+        Assert.Same(r.colAutonumfields(clsEinstellungenDB.AutonumFields.belegnr), r.AutonumberField)
+    End Sub
+
+    ''' <summary>
+    ''' The list of a user field as OpenUserlist shows it, without the modal loop.
+    ''' </summary>
+    <Fact>
+    Public Sub Userlist_EntryAddedAndSaved()
+        ConnectNewSQLite()
+        Dim f As New frmUserlist With {.UserfieldNo = 2}
+        f.Show()
+        DirectCast(f.Controls.Find("btnadduserlistdata", True)(0), Button).PerformClick()
+        Dim grd As DataGridView = f.Controls.Find("grdUserlist", True)(0)
+        grd.EditingControl.Text = "Gitterbox"
+        grd.EndEdit()
+        DirectCast(f.Controls.Find("btnok", True)(0), Button).PerformClick()
+        Assert.Equal("Gitterbox", New clsUserlist(2).Data.Single.value)
+    End Sub
+
+    ''' <summary>
+    ''' Take-over saves and reloads the same object; a check removed afterwards must be saved too.
+    ''' </summary>
+    <Fact>
+    Public Sub Reload_ThenUncheck_IsSaved()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.colTransactionInfosForMandatory(1).Checked = True
+        s.UpdateAll()
+        s.Load()
+        s.colTransactionInfosForMandatory(1).Checked = False
+        s.UpdateAll()
+        Assert.Equal("", Database.SettingsGetString("MandatoryFields"))
+        Assert.Equal(5, s.colTransactionInfosForMandatory.Count)
+    End Sub
+
+    <Fact>
+    Public Sub UserInGroup_WithLimitedRights_IsRefused()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        Dim grp As New clsBenutzergruppe(0, "Lager", Nothing)
+        grp.Rechtgruppe.rightGroupTauschpartner.rightEdit = True
+        s.MyBenutzergruppe.BenutzerGruppe.Add(grp)
+        Dim user As New clsBenutzer(0, "lager1", "geheim", grp.Rechtgruppe)
+        s.MyBenutzer.Benutzer.add(user)
+        s.Benutzersteuerung = True
+        s.Adminkennwort = "chef123"
+        ' The grouping dialog asks to save new users and groups first and reloads.
+        s.UpdateAll()
+        s.Load()
+        Dim p As New clsParent2(grp.Key, RelationModes.GroupIsParent, s.RelUserGruppen)
+        Assert.Contains(p.OutElements, Function(el) el.Key = user.key)
+        p.AddElement(user.key)
+        s.UpdateAll()
+
+        Dim r As clsEinstellungenDB = Loaded()
+        Assert.Equal("chef123", r.Adminkennwort)
+        Assert.Equal("Lager", New clsParent2(user.key, RelationModes.TypeIsParent, r.RelUserGruppen).InElements.Single.Name)
+        Database.DBBenutzer = r.MyBenutzer.Benutzer.GetBenutzer("LAGER1", "geheim")
+        Assert.True(CheckRight(rightGroups.rightGroupTauschpartner, rights.rightEdit, False))
+        Assert.False(CheckRight(rightGroups.rightGroupTauschpartner, rights.rightKill, False))
+        Assert.False(CheckRight(rightGroups.rightGroupSetup, rights.rightAccess, False))
+
+        ' A removed group no longer holds the user.
+        r.MyBenutzergruppe.KilledBenutzerGruppe.Add(r.MyBenutzergruppe.BenutzerGruppe.GetBenutzerGruppe(grp.Key))
+        r.UpdateAll()
+        Assert.Empty(New clsParent2(user.key, RelationModes.TypeIsParent, Loaded().RelUserGruppen).InElements)
+    End Sub
+
+    <Fact>
+    Public Sub TrashedPartner_IsRestored()
+        ConnectNewSQLite()
+        Dim key As Integer = NewPartner("Alt")
+        Dim trash As String = "SELECT key FROM tauschpartner WHERE killed = 1"
+        Assert.True(Database.killRecord("tauschpartner", New List(Of Integer) From {key}, True))
+        Assert.Equal(1, Database.DBSpecial.GetDataset(trash, False).Tables("table").Rows.Count)
+        Assert.True(Database.killRecord("tauschpartner", New List(Of Integer) From {key}, False))
+        Assert.Equal(0, Database.DBSpecial.GetDataset(trash, False).Tables("table").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub OldBookings_Archived_And_Compressed()
+        Dim file As String = ConnectNewSQLite()
+        Dim a As Integer = NewPartner("A"), b As Integer = NewPartner("B")
+        Dim lt As New clsLadungstraeger With {.kurzbez = "EUR", .bez1 = "Europalette"}
+        Assert.True(lt.Update())
+        Database.AnfangsbestandSet(a, lt.key, 100)
+        Dim booked As New List(Of clsBuchung) From {
+            New clsBuchung(a, b, New Date(2020, 1, 10), False), New clsBuchung(b, a, New Date(2020, 2, 10), False),
+            New clsBuchung(a, b, New Date(2020, 12, 31, 18, 0, 0), False), New clsBuchung(a, b, New Date(2023, 5, 1), False)}
+        For i As Integer = 0 To booked.Count - 1
+            booked(i).AddBewegung(0, lt.key, 10 + i, 1, 3, 1, "")
+            Assert.True(booked(i).UpdateKopf() And booked(i).UpdateBewegungen())
+        Next
+        Dim saldo = Function() Database.DBSpecial.GetDataset(mdlSQL.GetKontoSaldoSQL(a, b, lt.key, "", "", True), False).Tables("table").Rows(0)
+        Dim before As DataRow = saldo()
+        Dim koepfe = Function(sql As String) CInt(Database.DBSpecial.GetDataset("SELECT COUNT(*) FROM bewegungen_kopf" & sql, False).Tables("table").Rows(0)(0))
+        Dim docs As String = Path.Combine(Path.GetDirectoryName(file), "docs" & a)
+        Database.SystemSet("DocPath", docs)
+        Directory.CreateDirectory(Path.Combine(docs, "transaction", booked(0).kopf_key.ToString))
+        IO.File.WriteAllText(Path.Combine(docs, "transaction", booked(0).kopf_key.ToString, "beleg.txt"), "x")
+
+        Dim folder As String = Path.Combine(Path.GetDirectoryName(file), "archiv" & a)
+        Directory.CreateDirectory(folder)
+        Using owner As New Form
+            Assert.True(ArchivateDatabase(folder, New Date(2020, 12, 31), owner))
+            Assert.True(CopyTransactionDocuments(folder, New Date(2020, 12, 31), owner))
+            Assert.True(CompressTransactions(New Date(2020, 12, 31), True, "Übertrag", owner))
+        End Using
+
+        Dim archive As New clsDBSQLite(Directory.GetFiles(folder, "*.db").Single)
+        Assert.Equal("IsArchive", archive.TestConnection())
+        Assert.Equal(3, archive.GetDataset("SELECT COUNT(*) FROM bewegungen_kopf").Tables("table").Rows(0)(0))
+        Assert.False(archive.ExecuteNonQuery("DELETE FROM bewegungen_kopf"))
+        Assert.True(IO.File.Exists(Path.Combine(folder, "transaction", booked(0).kopf_key.ToString, "beleg.txt")))
+
+        ' One carried-forward booking at the end of the day replaces the three old ones.
+        Assert.Equal(1, koepfe(" WHERE zeit < " & GetTimestamp(New Date(2021, 1, 1))))
+        Assert.Equal(2, koepfe(""))
+        Dim after As DataRow = saldo()
+        For Each c As String In {"Eingang", "Ausgang", "Saldo", "Bestand"}
+            Assert.Equal(CInt(before(c)), CInt(after(c)))
+        Next
+    End Sub
+
+End Class
