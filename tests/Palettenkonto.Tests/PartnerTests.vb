@@ -95,4 +95,29 @@ Public Class PartnerTests
         main.cb_ltstatus.CheckState = CheckState.Checked
         Assert.Equal("EUR,GIT", Names(main.grdLadungstraeger))
     End Sub
+
+    <Fact>
+    Public Sub Partner_Grouped_GroupFilterClosedInLight()
+        Dim main As frmMain = OpenMain()
+        Database.TPGruppen.Add("Nord", 0, True)
+        Assert.True(Database.TPGruppen.WriteToDB())
+        Database.LoadGroups()
+        Dim nord As Long = Database.TPGruppen.GetElementByName("Nord").Key
+        Dim tp As New clsTauschpartnerWithGroup With {.kurzbez = "KUNDE", .bez1 = "Kunde"}
+        tp.Groups.AddKey(nord)
+        Assert.True(tp.Update())
+        Dim loaded As New clsTauschpartnerWithGroup
+        loaded.Load(tp.key)
+        Assert.Equal({CInt(nord)}, loaded.Groups.colInKey.ToArray)
+
+        ' The light version shows its message and keeps all groups.
+        main.SetDBStatus(True)
+        Using New DialogAnswerer(Function(d)
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            main.cb_groupTP.SelectedIndex = 1
+        End Using
+        Assert.Equal(0, main.cb_groupTP.SelectedIndex)
+    End Sub
 End Class
