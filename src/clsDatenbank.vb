@@ -1103,7 +1103,7 @@ Public Class clsDatenbank
             Dim pathliste() As String = IO.Directory.GetDirectories(Path)
             For i As Integer = 0 To pathliste.Length - 1
 
-                Dim tmp As String = pathliste(i).Substring(pathliste(i).LastIndexOf("\") + 1)
+                Dim tmp As String = IO.Path.GetFileName(pathliste(i))
                 ' Folders with non-numeric names are never touched.
                 If IsNumeric(tmp) Then
                     retlist.Add(CLng(tmp))

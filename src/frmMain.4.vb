@@ -381,7 +381,7 @@ Partial Public Class frmMain
                         ' partner shows yellow.
                         If .Rows(r).Cells(.Columns("key").Index).Value = Database.ChainKey Then .Rows(r).DefaultCellStyle.BackColor = Color.Aqua
                         If Database.mainkey.Contains(.Rows(r).Cells(.Columns("key").Index).Value) Then .Rows(r).DefaultCellStyle.BackColor = Color.Yellow
-                        If .Rows(r).Cells(.Columns("inaktiv").Index).Value = 1 Then
+                        If .Rows(r).Cells(.Columns("inaktiv").Index).Value = True Then
                             .Rows(r).DefaultCellStyle.ForeColor = Color.Gray
                         End If
                     Next

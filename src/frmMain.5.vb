@@ -187,7 +187,7 @@ Partial Public Class frmMain
         Dim sTT As String = ""
         ' ColumnIndex -1 is the row header.
         If e.ColumnIndex = -1 Then
-            If g.Rows(e.RowIndex).Cells("lock").Value = 1 Then
+            If g.Rows(e.RowIndex).Cells("lock").Value = True Then
                 sTT &= ml.getML("rowstatelock") & ControlChars.NewLine
             End If
 

@@ -45,6 +45,8 @@ Public Class PartnerTests
 
         main.cb_tpstatus.CheckState = CheckState.Indeterminate
         Assert.Equal("KUNDE-O,LIEF", Names(main.grdTauschpartner))
+        ' Inactive partners are greyed.
+        Assert.Equal({Color.Empty, Color.Gray}, main.grdTauschpartner.Rows.Cast(Of DataGridViewRow).OrderBy(Function(r) r.Cells("kurzbez").Value.ToString).Select(Function(r) r.DefaultCellStyle.ForeColor).ToArray)
         main.cb_tpstatus.CheckState = CheckState.Unchecked
         Assert.Equal("LIEF", Names(main.grdTauschpartner))
         main.cb_tpstatus.CheckState = CheckState.Indeterminate
@@ -119,5 +121,18 @@ Public Class PartnerTests
             main.cb_groupTP.SelectedIndex = 1
         End Using
         Assert.Equal(0, main.cb_groupTP.SelectedIndex)
+    End Sub
+
+    <Fact>
+    Public Sub DocumentFolders_OfDeletedPartners_AreRemoved()
+        ConnectNewSQLite()
+        Dim tp As New clsTauschpartner With {.kurzbez = "A", .bez1 = "A"}
+        tp.Update()
+        Dim docs As String = IO.Path.Combine(Folder, "tpdocs" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(docs, tp.key.ToString))
+        IO.Directory.CreateDirectory(IO.Path.Combine(docs, "999"))
+        Database.KillDocumentsOfType(docs, "tauschpartner", "key")
+        Assert.True(IO.Directory.Exists(IO.Path.Combine(docs, tp.key.ToString)))
+        Assert.False(IO.Directory.Exists(IO.Path.Combine(docs, "999")))
     End Sub
 End Class
