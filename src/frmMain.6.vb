@@ -419,18 +419,7 @@ Partial Public Class frmMain
         Dim kopf_key As Integer = GetSelectedKeys(grdKonto, True, "kopf_key")
         If kopf_key = 0 Then Exit Sub
 
-        frmBuchung.buchung(0) = New clsBuchung("", Date.MinValue)
-        If Not frmBuchung.buchung(0).Load(kopf_key) Then
-            MessageBox.Show(ml.getML("message023"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        ElseIf frmBuchung.buchung(0).lock Then
-            MessageBox.Show(Me, ml.getML("message017"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        ElseIf Not frmBuchung.buchung(0).Locking(True) Then
-            MessageBox.Show(ml.getML("message018"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Else
-            frmBuchung.ShowDialog(Me)
-            frmBuchung.buchung(0).Locking(False)
-            RefreshAll(0, 0, Nothing, kopf_key)
-        End If
+        If Buchung_Open(kopf_key) Then RefreshAll(0, 0, Nothing, kopf_key)
 
         If frmBuchung.OpenDocumentAfterClose Then
             Dim fdb As New frmDocBrowser
@@ -442,6 +431,26 @@ Partial Public Class frmMain
         frmBuchung.buchung = Nothing
         frmBuchung = Nothing
     End Sub
+
+    ''' <summary>
+    ''' Lädt die Buchung in frmBuchung und zeigt sie, gesperrt solange der Dialog offen ist. True,
+    ''' wenn der Dialog gezeigt wurde.
+    ''' </summary>
+    Private Function Buchung_Open(ByVal kopf_key As Integer) As Boolean
+        frmBuchung.buchung(0) = New clsBuchung("", Date.MinValue)
+        If Not frmBuchung.buchung(0).Load(kopf_key) Then
+            MessageBox.Show(ml.getML("message023"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf frmBuchung.buchung(0).lock Then
+            MessageBox.Show(Me, ml.getML("message017"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        ElseIf Not frmBuchung.buchung(0).Locking(True) Then
+            MessageBox.Show(ml.getML("message018"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Else
+            frmBuchung.ShowDialog(Me)
+            frmBuchung.buchung(0).Locking(False)
+            Return True
+        End If
+        Return False
+    End Function
 
 #End Region
 
@@ -483,17 +492,7 @@ Partial Public Class frmMain
     ''' Öffnet eine Buchung aus der Webbestätigung in frmBuchung.
     ''' </summary>
     Private Sub BelegOeffnen(ByVal kopf_key As Long)
-        frmBuchung.buchung(0) = New clsBuchung("", Date.MinValue)
-        If Not frmBuchung.buchung(0).Load(kopf_key) Then
-            MessageBox.Show(ml.getML("message023"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        ElseIf frmBuchung.buchung(0).lock Then
-            MessageBox.Show(Me, ml.getML("message017"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        ElseIf Not frmBuchung.buchung(0).Locking(True) Then
-            MessageBox.Show(ml.getML("message018"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-        Else
-            frmBuchung.ShowDialog(Me)
-            frmBuchung.buchung(0).Locking(False)
-        End If
+        Buchung_Open(kopf_key)
         frmBuchung = Nothing
         RefreshAll()
     End Sub
@@ -1135,15 +1134,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub webbest_menu_Click(sender As Object, e As EventArgs) Handles webbest_menu.Click
         If IsNothing(Database) Then Exit Sub
-        If Database.DBType <> clsDatenbank.DBTypes.PostgreSQL Then
-            Using info As New frmWebbestInfo(True)
-                info.ShowDialog(Me)
-            End Using
-        Else
-            Using kontext As New clsWebbestKontext(AddressOf BelegOeffnen)
-                PktoImport.Vorschau.ImportVorschau.Zeige(kontext, Me)
-            End Using
-        End If
+        StartImport(New PktoImport.Vorschau.ImportVorschau)
         WebbestZaehlerJetzt()
     End Sub
 
@@ -1180,6 +1171,14 @@ Partial Public Class frmMain
 
     Private Sub Plugin_Click(sender As Object, e As EventArgs)
         If IsNothing(Database) Then Exit Sub
+        StartImport(DirectCast(sender, ToolStripMenuItem).Tag)
+    End Sub
+
+    ''' <summary>
+    ''' Startet ein Import-Plug-in mit dem Importkontext; ohne PostgreSQL zeigt frmWebbestInfo den
+    ''' Hinweis darauf.
+    ''' </summary>
+    Private Sub StartImport(ByVal Plugin As Norbenex.ImportPluginInterface.IImportPlugin)
         If Database.DBType <> clsDatenbank.DBTypes.PostgreSQL Then
             Using info As New frmWebbestInfo(True)
                 info.ShowDialog(Me)
@@ -1187,7 +1186,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
         Using kontext As New clsWebbestKontext(AddressOf BelegOeffnen)
-            DirectCast(DirectCast(sender, ToolStripMenuItem).Tag, Norbenex.ImportPluginInterface.IImportPlugin).Starte(kontext, Me)
+            Plugin.Starte(kontext, Me)
         End Using
     End Sub
 
