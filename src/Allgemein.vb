@@ -144,25 +144,18 @@ Public Module Allgemein
         Try
             Dim data() As Byte
             If Encode Then
-                If Reverse Then Text = StrReverse(Text)
-                data = Encoding.UTF8.GetBytes(Text)
-                If WithKey Then
-                    For i As Integer = 0 To data.Length - 1
-                        data(i) = data(i) Xor key(i Mod key.Length)
-                    Next
-                End If
-                Return Convert.ToBase64String(data)
+                data = Encoding.UTF8.GetBytes(IIf(Reverse, StrReverse(Text), Text))
             Else
                 data = Convert.FromBase64String(Text)
-                If WithKey Then
-                    For i As Integer = 0 To data.Length - 1
-                        data(i) = data(i) Xor key(i Mod key.Length)
-                    Next
-                End If
-                Text = Encoding.UTF8.GetString(data)
-                If Reverse Then Text = StrReverse(Text)
-                Return Text
             End If
+            If WithKey Then
+                For i As Integer = 0 To data.Length - 1
+                    data(i) = data(i) Xor key(i Mod key.Length)
+                Next
+            End If
+            If Encode Then Return Convert.ToBase64String(data)
+            Text = Encoding.UTF8.GetString(data)
+            Return IIf(Reverse, StrReverse(Text), Text)
         Catch
             Return ""
         End Try

@@ -178,15 +178,22 @@ Public Module mdlDatenbank
     ''' Eine gemerkte Datenbank ist "Typ|RecentDBString".
     ''' </summary>
     Public Function ConnectToRecentDB(ByVal Entry As String, Optional ByVal Silent As Boolean = False) As Boolean
+        Dim db As clsDatenbank = ParseDBEntry(Entry)
+        If IsNothing(db) Then Return False
+        Return ConnectToDatabase(db.DBType, db.DBName, db.DBServer, db.DBusername, db.DBpassword, db.DBport, Silent)
+    End Function
+
+    ''' <summary>
+    ''' Die Datenbank einer gemerkten Zeile, noch nicht verbunden; Nothing für eine unlesbare Zeile.
+    ''' </summary>
+    Public Function ParseDBEntry(ByVal Entry As String) As clsDatenbank
         Dim parts() As String = Entry.Split({"|"c}, 2)
-        If parts.Length <> 2 OrElse Not IsNumeric(parts(0)) Then Return False
+        If parts.Length <> 2 OrElse Not IsNumeric(parts(0)) Then Return Nothing
         Dim dbType As clsDatenbank.DBTypes = CInt(parts(0))
-        If dbType = clsDatenbank.DBTypes.PostgreSQL Then
-            Dim p() As String = parts(1).Split("&"c)
-            If p.Length <> 5 Then Return False
-            Return ConnectToDatabase(dbType, p(0), p(1), p(3), CodeString(p(4), False, False, True), p(2), Silent)
-        End If
-        Return ConnectToDatabase(dbType, parts(1), "", "", "", "", Silent)
+        If dbType <> clsDatenbank.DBTypes.PostgreSQL Then Return New clsDatenbank(dbType, parts(1))
+        Dim p() As String = parts(1).Split("&"c)
+        If p.Length <> 5 Then Return Nothing
+        Return New clsDatenbank(dbType, p(0), p(1), p(2), p(3), CodeString(p(4), False, False, True))
     End Function
 
     Public Function CurrentDBEntry() As String
@@ -351,13 +358,12 @@ Public Module mdlDatenbank
     ''' </summary>
     Public Function RestoreDatabase(ByVal Entry As String, ByVal BackupFile As String) As Boolean
         Try
-            Dim parts() As String = Entry.Split({"|"c}, 2)
-            If CInt(parts(0)) = clsDatenbank.DBTypes.SQLite Then
-                IO.File.Copy(BackupFile, parts(1), True)
+            Dim db As clsDatenbank = ParseDBEntry(Entry)
+            If db.DBType = clsDatenbank.DBTypes.SQLite Then
+                IO.File.Copy(BackupFile, db.DBName, True)
                 Return True
             End If
-            Dim p() As String = parts(1).Split("&"c)
-            Return RunPgTool("pg_restore", "--clean --if-exists -d """ & p(0) & """ """ & BackupFile & """", p(1), p(2), p(3), CodeString(p(4), False, False, True))
+            Return RunPgTool("pg_restore", "--clean --if-exists -d """ & db.DBName & """ """ & BackupFile & """", db.DBServer, db.DBport, db.DBusername, db.DBpassword)
         Catch
             Return False
         End Try
