@@ -14,14 +14,20 @@ Public Module TestDB
     End Sub
 
     ''' <summary>
+    ''' An open main window of an earlier test lets its database go first, as the program does.
+    ''' </summary>
+    Public Sub ReleaseMainWindow()
+        For Each main As frmMain In Application.OpenForms.OfType(Of frmMain).ToList
+            main.SetDBStatus(False)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' A new SQLite database made by the program's create script, connected as the program does.
     ''' </summary>
     Public Function ConnectNewSQLite(Optional ByVal Name As String = "") As String
         InitLanguage()
-        ' An open main window of an earlier test lets its database go first, as the program does.
-        For Each main As frmMain In Application.OpenForms.OfType(Of frmMain).ToList
-            main.SetDBStatus(False)
-        Next
+        ReleaseMainWindow()
         Directory.CreateDirectory(Folder)
         Dim file As String = Path.Combine(Folder, If(Name = "", Guid.NewGuid.ToString("N"), Name) & ".db")
         Dim log As String = ""

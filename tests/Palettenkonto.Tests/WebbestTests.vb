@@ -13,9 +13,7 @@ Public Class WebbestTests
     ''' </summary>
     Private Shared Function ConnectNewPostgreSQL() As String
         InitLanguage()
-        For Each main As frmMain In Application.OpenForms.OfType(Of frmMain).ToList
-            main.SetDBStatus(False)
-        Next
+        ReleaseMainWindow()
         Dim name As String = "pkto_test_" & Guid.NewGuid.ToString("N").Substring(0, 8)
         Dim log As String = ""
         Assert.True(New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, PGSetting("HOST", "127.0.0.1"), PGSetting("PORT", "5432"),
