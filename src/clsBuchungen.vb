@@ -82,12 +82,17 @@ Public Class clsBuchung
         End Set
     End Property
 
+    ''' <summary>
+    ''' Tells the date and the time picker, both bound to zeit, that the other one changed it.
+    ''' </summary>
+    Public Event zeitChanged As EventHandler
     Public Property zeit() As DateTime
         Get
             Return dtzeit
         End Get
         Set
             dtzeit = Value
+            RaiseEvent zeitChanged(Me, EventArgs.Empty)
         End Set
     End Property
 

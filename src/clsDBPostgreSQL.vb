@@ -162,6 +162,14 @@ Public Class clsDBPostgreSQL
                 ' The result is always named "table"; callers read it by that name.
                 da.Fill(ds, "table")
             End Using
+            ' PostgreSQL folds unquoted aliases to lower case; the columns keep the case the SQL
+            ' writes (AS Eingang), which the grids look them up by.
+            If ds.Tables.Contains("table") Then
+                For Each c As DataColumn In ds.Tables("table").Columns
+                    Dim m = Regex.Match(stm, "\bAS\s+(" & Regex.Escape(c.ColumnName) & ")\b", RegexOptions.IgnoreCase)
+                    If m.Success Then c.ColumnName = m.Groups(1).Value
+                Next
+            End If
 
             DBConnection.Close()
             Return ds

@@ -207,7 +207,6 @@ Partial Class frmBuchung
         Me.FlowLayoutPanel2.Controls.Add(Me.gb_postactions)
         Me.FlowLayoutPanel2.Controls.Add(Me.Panel1)
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(10, 173)
-        Me.FlowLayoutPanel2.MaximumSize = New System.Drawing.Size(550, 0)
         Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
         Me.FlowLayoutPanel2.Size = New System.Drawing.Size(550, 645)
         Me.FlowLayoutPanel2.TabIndex = 48
@@ -245,8 +244,12 @@ Partial Class frmBuchung
         Me.FlowLayoutPanel1.Controls.Add(Me.lbluserfield3)
         Me.FlowLayoutPanel1.Controls.Add(Me.cbuserfield3)
         Me.FlowLayoutPanel1.Controls.Add(Me.btnadduserlist_3)
+        Me.FlowLayoutPanel1.SetFlowBreak(Me.dtpzeit, True)
+        Me.FlowLayoutPanel1.SetFlowBreak(Me.tbbelegnr, True)
+        Me.FlowLayoutPanel1.SetFlowBreak(Me.tbtext, True)
+        Me.FlowLayoutPanel1.SetFlowBreak(Me.btnadduserlist_1, True)
+        Me.FlowLayoutPanel1.SetFlowBreak(Me.btnadduserlist_2, True)
         Me.FlowLayoutPanel1.Location = New System.Drawing.Point(3, 16)
-        Me.FlowLayoutPanel1.MaximumSize = New System.Drawing.Size(536, 0)
         Me.FlowLayoutPanel1.Name = "FlowLayoutPanel1"
         Me.FlowLayoutPanel1.Padding = New System.Windows.Forms.Padding(6, 6, 6, 0)
         Me.FlowLayoutPanel1.Size = New System.Drawing.Size(534, 0)
@@ -645,7 +648,7 @@ Partial Class frmBuchung
         Me.Name = "frmBuchung"
         Me.Padding = New System.Windows.Forms.Padding(10)
         Me.ShowInTaskbar = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "frmBuchung"
         Me.gb_tp1.ResumeLayout(False)
         Me.gb_tp2.ResumeLayout(False)

@@ -157,13 +157,20 @@ Public Class frmBuchung
 
     Private Sub BindInputFieldsToBuchung()
         ' Clear first: adding a second binding for the same property throws. This method runs
-        ' again on every page switch.
+        ' again on every page switch. Mono leaves a cleared binding listening to its control, so
+        ' each old binding is stopped first and cannot write into the other page's booking.
+        For Each ctrl As Control In {dtpdatum, dtpzeit, tbbelegnr, tbtext, cbuserfield1, cbuserfield2, cbuserfield3}
+            For Each b As Binding In ctrl.DataBindings
+                b.DataSourceUpdateMode = DataSourceUpdateMode.Never
+                b.ControlUpdateMode = ControlUpdateMode.Never
+            Next
+        Next
         dtpdatum.DataBindings.Clear()
         ' Both pickers are bound to the same zeit value. Each shows only its part through its
         ' format, and an edit in either writes the whole DateTime back.
-        dtpdatum.DataBindings.Add("value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpdatum.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         dtpzeit.DataBindings.Clear()
-        dtpzeit.DataBindings.Add("value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtpzeit.DataBindings.Add("Value", buchung(page), "zeit", True, DataSourceUpdateMode.OnPropertyChanged)
         tbbelegnr.DataBindings.Clear()
         tbbelegnr.DataBindings.Add("Text", buchung(page), "belegnr", True, DataSourceUpdateMode.OnPropertyChanged)
         tbtext.DataBindings.Clear()

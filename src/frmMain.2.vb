@@ -151,26 +151,26 @@ Partial Public Class frmMain
     Private Sub MarkiereUnterschritteneMeldebestandInKontoSumme()
         If IsNothing(Database) Then Exit Sub
         With grdKontoSumme
-            If .Columns.Contains("bestand") AndAlso .Columns.Contains("minvalue") Then
+            If .Columns.Contains("Bestand") AndAlso .Columns.Contains("minvalue") Then
                 If .Rows.Count > 0 Then
                     For g As Integer = 0 To .Rows.Count - 1
-                        If IsNumeric(.Rows(g).Cells(.Columns("bestand").Index).Value) And IsNumeric(.Rows(g).Cells(.Columns("minvalue").Index).Value) Then
-                            Dim bestand As Integer = .Rows(g).Cells(.Columns("bestand").Index).Value
+                        If IsNumeric(.Rows(g).Cells(.Columns("Bestand").Index).Value) And IsNumeric(.Rows(g).Cells(.Columns("minvalue").Index).Value) Then
+                            Dim bestand As Integer = .Rows(g).Cells(.Columns("Bestand").Index).Value
                             Dim minwert As Integer = .Rows(g).Cells(.Columns("minvalue").Index).Value
                             If minwert > 0 Then
                                 ' Marks stock at or below the minimum: minvalue 10 and bestand 10
                                 ' gives 0, so the cell turns red. Rows with minvalue 0 or less, or
                                 ' non-numeric cells, keep whatever style they already had.
                                 If bestand - minwert < 1 Then
-                                    .Rows(g).Cells("bestand").Style.BackColor = Color.Red
-                                    .Rows(g).Cells("bestand").Style.SelectionBackColor = Color.Red
-                                    .Rows(g).Cells("bestand").Style.SelectionForeColor = Color.White
+                                    .Rows(g).Cells("Bestand").Style.BackColor = Color.Red
+                                    .Rows(g).Cells("Bestand").Style.SelectionBackColor = Color.Red
+                                    .Rows(g).Cells("Bestand").Style.SelectionForeColor = Color.White
                                 Else
                                     ' Nothing restores the inherited grid colours once the stock
                                     ' is back above the minimum.
-                                    .Rows(g).Cells("bestand").Style.BackColor = Nothing
-                                    .Rows(g).Cells("bestand").Style.SelectionBackColor = Nothing
-                                    .Rows(g).Cells("bestand").Style.SelectionForeColor = Nothing
+                                    .Rows(g).Cells("Bestand").Style.BackColor = Nothing
+                                    .Rows(g).Cells("Bestand").Style.SelectionBackColor = Nothing
+                                    .Rows(g).Cells("Bestand").Style.SelectionForeColor = Nothing
                                 End If
                             End If
                         End If

@@ -150,8 +150,8 @@ Partial Public Class frmMain
                 Database.AnfangsbestandKill(TPkey, LTkey, False)
                 grdKontoSumme.Rows(e.RowIndex).Cells("minvalue").Value = 0
             Else
-                Dim Auslieferung As Integer = grdKontoSumme(grdKontoSumme.Columns("ausgang").Index, e.RowIndex).Value
-                Dim Einnahme As Integer = grdKontoSumme(grdKontoSumme.Columns("eingang").Index, e.RowIndex).Value
+                Dim Auslieferung As Integer = grdKontoSumme(grdKontoSumme.Columns("Ausgang").Index, e.RowIndex).Value
+                Dim Einnahme As Integer = grdKontoSumme(grdKontoSumme.Columns("Eingang").Index, e.RowIndex).Value
                 ' The grid shows the current balance, so the opening stock is worked back from it:
                 ' entering 100 with eingang 30 and ausgang 10 stores 100 - 30 + 10 = 80.
                 Dim newAnfangsbestand As Integer = CInt(newValue) - Einnahme + Auslieferung

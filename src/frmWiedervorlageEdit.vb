@@ -26,7 +26,7 @@ Public Class frmWiedervorlageEdit
         tbwvtext.DataBindings.Add("Text", wv, "wvtext", True, DataSourceUpdateMode.OnPropertyChanged)
 
         dtp_wvdatum.DataBindings.Clear()
-        dtp_wvdatum.DataBindings.Add("value", wv, "wvdatum", True, DataSourceUpdateMode.OnPropertyChanged)
+        dtp_wvdatum.DataBindings.Add("Value", wv, "wvdatum", True, DataSourceUpdateMode.OnPropertyChanged)
 
         Me.Text = Me.Text & " [" & ml.getML("BuchungNr") & " " & wv.Bewegung_kopf_key & "]"
         ' Key 0 means not yet stored: no author info and nothing to delete.

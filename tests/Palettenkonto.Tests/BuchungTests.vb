@@ -24,15 +24,17 @@ Public Class BuchungTests
     End Function
 
     ''' <summary>
-    ''' frmBuchung as the main window opens it, saved with its OK button.
+    ''' frmBuchung as the main window opens it, saved with its OK button; Edit types into each page.
     ''' </summary>
-    Private Shared Function Book(ByVal b0 As clsBuchung, Optional ByVal b1 As clsBuchung = Nothing) As Boolean
+    Private Shared Function Book(ByVal b0 As clsBuchung, Optional ByVal b1 As clsBuchung = Nothing, Optional ByVal Edit As Action(Of frmBuchung) = Nothing) As Boolean
         Dim f As frmBuchung = Palettenkonto_v3.My.MyProject.Forms.frmBuchung
         f.buchung(0) = b0
         f.buchung(1) = b1
         f.Show()
         Application.DoEvents()
+        If Not IsNothing(Edit) Then Edit(f)
         If Not IsNothing(b1) Then f.btnchainforward.PerformClick()
+        If Not IsNothing(Edit) AndAlso Not IsNothing(b1) Then Edit(f)
         f.btnok2.PerformClick()
         Dim done As Boolean = f.BuchungDone
         f.Close()
@@ -106,6 +108,103 @@ Public Class BuchungTests
         Dim check As New clsBuchung
         check.Load(first.kopf_key)
         Assert.False(check.lock)
+    End Sub
+
+    <Fact>
+    Public Sub Booking_PickedDateTime_And_ChainHeaders_AreSaved()
+        OpenMain()
+        Dim a As Integer = NewPartner("A"), b As Integer = NewPartner("B"), c As Integer = NewPartner("C")
+        Dim lt As New clsLadungstraeger With {.kurzbez = "EUR", .bez1 = "Europalette"}
+        lt.Update()
+        Dim first As New clsBuchung(a, b, Now, False), second As New clsBuchung(a, c, Now, False)
+        first.AddBewegung(0, lt.key, 5, 1, 0, 1, "")
+        ' Date and time picked on the first page, each page's own header typed in.
+        Assert.True(Book(first, second, Sub(f)
+                                             If f.page = 0 Then
+                                                 f.dtpdatum.Value = New Date(2026, 12, 10, f.dtpdatum.Value.Hour, f.dtpdatum.Value.Minute, 0)
+                                                 f.dtpzeit.Value = f.dtpzeit.Value.Date.AddHours(9).AddMinutes(30)
+                                             End If
+                                             f.tbbelegnr.Text = "B" & f.page
+                                             f.tbtext.Text = "T" & f.page
+                                         End Sub))
+        Dim koepfe As DataTable = Database.DBSpecial.GetDataset("SELECT key, belegnr, text FROM bewegungen_kopf ORDER BY key", False).Tables("table")
+        Assert.Equal({"B0T0", "B1T1"}, koepfe.Rows.Cast(Of DataRow).Select(Function(r) r("belegnr") & r("text")).ToArray)
+        Dim saved As New clsBuchung
+        saved.Load(koepfe.Rows(0)("key"))
+        Assert.Equal(New Date(2026, 12, 10, 9, 30, 0), saved.zeit)
+    End Sub
+
+    <Fact>
+    Public Sub BookingForm_ShowsEveryFieldButtonAndTheGrid()
+        OpenMain()
+        Database.SystemSet("userfield1_active", "1")
+        Dim f As frmBuchung = Palettenkonto_v3.My.MyProject.Forms.frmBuchung
+        f.buchung(0) = New clsBuchung(NewPartner("A"), NewPartner("B"), Now, False)
+        f.Show()
+        Application.DoEvents()
+        ' Each control lies wholly inside every panel and box around it, so none is cut off.
+        For Each c As Control In {f.dtpdatum, f.dtpzeit, f.tbbelegnr, f.tbtext, f.cbuserfield1, f.grdBuchung, f.cb_ltstatus, f.btnok2, f.btnexit}
+            Dim r As Rectangle = c.Bounds
+            Dim p As Control = c.Parent
+            Do Until p Is f
+                Assert.True(p.ClientRectangle.Contains(r), c.Name & " cut off by " & p.Name)
+                r.Offset(p.Location)
+                p = p.Parent
+            Loop
+        Next
+        f.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Types a value into a cell of the main window's sum grid as a user would.
+    ''' </summary>
+    Private Shared Sub TypeSum(ByVal main As frmMain, ByVal Column As String, ByVal Value As String)
+        With main.grdKontoSumme
+            .CurrentCell = .Rows(0).Cells(Column)
+            .EditingControl.Text = Value
+            .EndEdit()
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub Stock_OpeningAndMinimum_ShowTheAlarm()
+        Dim main As frmMain = OpenMain()
+        Dim a As Integer = NewPartner("A"), b As Integer = NewPartner("B")
+        Dim lt As New clsLadungstraeger With {.kurzbez = "EUR", .bez1 = "Europalette"}
+        lt.Update()
+        Dim first As New clsBuchung(a, b, Now, False)
+        first.AddBewegung(0, lt.key, 10, 1, 4, 1, "")
+        Assert.True(Book(first))
+        Database.mainkey = New List(Of Integer) From {a}
+        main.RefreshAll(b, lt.key)
+        ' The stock is kept against all partners.
+        main.grdTauschpartner.SelectAll()
+        Pump()
+
+        ' The stock typed in is the balance; the opening stock is worked back from it.
+        TypeSum(main, "Bestand", "50")
+        Assert.Equal(50, Bestand(a, b, lt.key))
+        TypeSum(main, "minvalue", "60")
+        Assert.Equal(Color.Red, main.grdKontoSumme.Rows(0).Cells("Bestand").Style.BackColor)
+        ' Mono's grid keeps its horizontal scroll when emptied on disconnect and cannot paint then.
+        main.grdKontoSumme.CurrentCell = main.grdKontoSumme(0, 0)
+    End Sub
+
+    <Fact>
+    Public Sub Reminder_OnALaterDate_IsNotYetDue()
+        ConnectNewSQLite()
+        ' As EditWiedervorlage opens it, behind the licence check.
+        Dim f As frmWiedervorlageEdit = Palettenkonto_v3.My.MyProject.Forms.frmWiedervorlageEdit
+        f.wv = New clsWiedervorlage
+        f.wv.Load(7)
+        f.Show()
+        f.dtp_wvdatum.Value = Today.AddDays(3)
+        f.btnok.PerformClick()
+        Database.RefreshCountWV()
+        Assert.Equal(0, Database.CountWiedervorlage)
+        Dim saved As New clsWiedervorlage
+        saved.Load(7)
+        Assert.Equal(Today.AddDays(3), saved.wvdatum)
     End Sub
 
     <Fact>

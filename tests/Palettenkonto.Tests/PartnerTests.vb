@@ -124,6 +124,44 @@ Public Class PartnerTests
     End Sub
 
     <Fact>
+    Public Sub PostgreSQL_PartnersCarriersBooking_FillTheAccount()
+        Dim main As frmMain = OpenMain()
+        main.SetDBStatus(False)
+        Dim name As String = ConnectNewPostgreSQL()
+        Try
+            main.SetDBStatus(True)
+            ' Partners and carriers saved through the main window's Neu buttons.
+            For Each n As String In {"A", "B", "EUR", "GIT"}
+                Using New DialogAnswerer(Function(d)
+                                             Dim kurzbez As TextBox = d.Controls.Find("tbkurzbez", True).FirstOrDefault
+                                             If IsNothing(kurzbez) Then Return False
+                                             kurzbez.Text = n
+                                             d.Controls.Find("tbbez1", True)(0).Text = n
+                                             DirectCast(d.Controls.Find("btnok", True)(0), Button).PerformClick()
+                                             Return True
+                                         End Function)
+                    If n.Length = 1 Then main.btnTauschpartnerNew.PerformClick() Else main.btnLadungstraegerNew.PerformClick()
+                End Using
+            Next
+            Dim tp As Integer() = GetAllKeys(main.grdTauschpartner).OrderBy(Function(k) k).ToArray
+            Dim lt As Integer() = GetAllKeys(main.grdLadungstraeger).OrderBy(Function(k) k).ToArray
+            Assert.Equal(2, lt.Length)
+            Dim beleg As New clsBuchung(tp(0), tp(1), Now, False)
+            beleg.AddBewegung(0, lt(0), 10, 1, 4, 1, "")
+            Assert.True(beleg.UpdateComplete())
+
+            Database.mainkey = New List(Of Integer) From {tp(0)}
+            main.RefreshAll(tp(1), lt(0))
+            Assert.Equal(1, main.grdKonto.Rows.Count)
+            Assert.Equal(ml.getML("grdKontoColumnltinput"), main.grdKonto.Columns("Eingang").HeaderText)
+            Assert.Equal(6, CInt(main.grdKontoSumme.Rows(0).Cells("Saldo").Value))
+        Finally
+            main.SetDBStatus(False)
+            DropPostgreSQL(name)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DocumentFolders_OfDeletedPartners_AreRemoved()
         ConnectNewSQLite()
         Dim tp As New clsTauschpartner With {.kurzbez = "A", .bez1 = "A"}

@@ -7,38 +7,6 @@ Imports Npgsql
 ''' </summary>
 Public Class WebbestTests
 
-    ''' <summary>
-    ''' A new PostgreSQL database, connected as DatenbankTests does: the light licence refuses
-    ''' PostgreSQL in ConnectToDatabase.
-    ''' </summary>
-    Private Shared Function ConnectNewPostgreSQL() As String
-        InitLanguage()
-        ReleaseMainWindow()
-        Dim name As String = "pkto_test_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Dim log As String = ""
-        Assert.True(New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, PGSetting("HOST", "127.0.0.1"), PGSetting("PORT", "5432"),
-                                     PGSetting("USER", "pkto"), PGSetting("PASSWORD", "pkto")).DBSpecial.DBCreate(log))
-        Assert.Equal("", log)
-        Database = New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, PGSetting("HOST", "127.0.0.1"), PGSetting("PORT", "5432"),
-                                    PGSetting("USER", "pkto"), PGSetting("PASSWORD", "pkto"))
-        Database.LoadSystemSettings()
-        Database.DBBenutzer = Login()
-        Database.InitDB()
-        Return name
-    End Function
-
-    Private Shared Sub DropPostgreSQL(ByVal Name As String)
-        Database = Nothing
-        NpgsqlConnection.ClearAllPools()
-        Using con As New NpgsqlConnection("Host=" & PGSetting("HOST", "127.0.0.1") & ";Port=" & PGSetting("PORT", "5432") &
-                                          ";Username=" & PGSetting("USER", "pkto") & ";Password=" & PGSetting("PASSWORD", "pkto") & ";Database=postgres")
-            con.Open()
-            Using cmd As New NpgsqlCommand("DROP DATABASE IF EXISTS " & Name & " WITH (FORCE)", con)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-    End Sub
-
     <Fact>
     Public Sub PostgreSQL_Kontext_Verbindung_Importrecht_Beleg_KontoNeuLaden()
         Dim name As String = ConnectNewPostgreSQL()
