@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 
 Module mdlDBAccess
 
-    Private con As OleDbConnection = New OleDbConnection
+    Private con As OleDbConnection
     Private da As OleDbDataAdapter
     Private sql As String
 
@@ -11,7 +11,9 @@ Module mdlDBAccess
     Public Function OpenAccessDB(ByVal sourceDB As String, ByVal ConnectionString As String) As DataSet
         Dim dsall As DataSet = New DataSet
         Try
-            con.ConnectionString = ConnectionString
+            ' The builder fails where OleDb can't be had (Mono) before a connection exists, whose
+            ' finalizer would end the process there.
+            con = New OleDbConnection(New OleDbConnectionStringBuilder(ConnectionString).ConnectionString)
             sql = "SELECT * FROM mandant"
             da = New OleDbDataAdapter(sql, con)
             da.Fill(dsall, "tauschpartner")

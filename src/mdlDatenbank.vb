@@ -388,26 +388,36 @@ Public Module mdlDatenbank
         If IsNothing(ds) Then ds = OpenAccessDB(SourceDB, csAcess(SourceDB, 2))
         If IsNothing(ds) Then Return False
 
+        ' Version 2 has no booking heads: each movement gets its own, made from the same row's values
+        ' and with the movement's key.
+        Dim kopf As DataTable = Database.DBSpecial.GetDataset("SELECT * FROM bewegungen_kopf WHERE 1 = 0", False).Tables("table")
         Dim statements As New List(Of KeyValuePair(Of String, Dictionary(Of String, Object)))
         For Each source As DataTable In ds.Tables
             Dim target As DataTable = Database.DBSpecial.GetDataset("SELECT * FROM " & source.TableName & " WHERE 1 = 0", False).Tables("table")
             Dim cols As List(Of String) = source.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName.ToLower).Where(Function(c) target.Columns.Contains(c)).ToList
             If cols.Count = 0 Then Continue For
+            Dim heads As List(Of String) = If(source.TableName = "bewegungen", source.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName.ToLower).Where(Function(c) kopf.Columns.Contains(c)).ToList, New List(Of String))
+            If heads.Count > 0 Then cols.Add("bewegungen_kopf_key")
             Dim insert As String = "INSERT INTO " & source.TableName & " (" & String.Join(", ", cols) & ") VALUES (" & String.Join(", ", cols.Select(Function(c) "@" & c)) & ")"
             For Each r As DataRow In source.Rows
                 Dim params As New Dictionary(Of String, Object)
                 For Each c As String In cols
-                    params.Add("@" & c, r(c))
+                    params.Add("@" & c, r(If(c = "bewegungen_kopf_key", "key", c)))
                 Next
                 ' Settings of the old database replace the same keys of the open one.
                 If source.TableName = "system" And params.ContainsKey("@key") Then statements.Add(New KeyValuePair(Of String, Dictionary(Of String, Object))("DELETE FROM system WHERE key = @key", params))
+                If heads.Count > 0 Then statements.Add(New KeyValuePair(Of String, Dictionary(Of String, Object))("INSERT INTO bewegungen_kopf (" & String.Join(", ", heads) & ") VALUES (" & String.Join(", ", heads.Select(Function(c) "@" & c)) & ")", heads.ToDictionary(Function(c) "@" & c, Function(c) r(c))))
                 statements.Add(New KeyValuePair(Of String, Dictionary(Of String, Object))(insert, params))
             Next
         Next
 
         Database.Transaction(True)
         For Each s In statements
-            Database.DBSpecial.ExecuteNonQuery(s.Key, -1, True, True, s.Value)
+            ' A failed insert undoes the whole import.
+            If Not Database.DBSpecial.ExecuteNonQuery(s.Key, -1, True, True, s.Value) And s.Key.StartsWith("INSERT") Then
+                Database.Transaction(False, True)
+                Return False
+            End If
         Next
         Database.Transaction(False)
         Return True

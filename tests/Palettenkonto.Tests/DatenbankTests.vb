@@ -136,4 +136,13 @@ Public Class DatenbankTests
         Assert.Equal(1, PartnerCount())
         Database = Nothing
     End Sub
+
+    <Fact>
+    Public Sub ImportV2_WithoutOleDb_Fails()
+        ConnectNewSQLite()
+        Dim mdb As String = Path.Combine(Folder, "v2.mdb")
+        File.WriteAllText(mdb, "")
+        ' Mono has no OleDb: the import ends in False (message040) instead of an exception.
+        Assert.False(ImportV2Database(mdb))
+    End Sub
 End Class
