@@ -361,9 +361,12 @@ Public Module mdlDatenbank
             Dim db As clsDatenbank = ParseDBEntry(Entry)
             If db.DBType = clsDatenbank.DBTypes.SQLite Then
                 IO.File.Copy(BackupFile, db.DBName, True)
-                Return True
+            ElseIf Not RunPgTool("pg_restore", "--clean --if-exists -d """ & db.DBName & """ """ & BackupFile & """", db.DBServer, db.DBport, db.DBusername, db.DBpassword) Then
+                Return False
             End If
-            Return RunPgTool("pg_restore", "--clean --if-exists -d """ & db.DBName & """ """ & BackupFile & """", db.DBServer, db.DBport, db.DBusername, db.DBpassword)
+            ' The backup's connections are seats of its time: the restored database starts without them.
+            db.DBSpecial.ExecuteNonQuery("DELETE FROM connections")
+            Return True
         Catch
             Return False
         End Try

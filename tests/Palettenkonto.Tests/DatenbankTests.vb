@@ -73,6 +73,7 @@ Public Class DatenbankTests
     <Fact>
     Public Sub SQLite_Backup_Restore_Vacuum_Refresh()
         Dim file As String = ConnectNewSQLite()
+        Database.ClientID = Database.ConnectionAdd()
         AddPartner("A")
         Dim backup As String = file & ".backup"
         Assert.True(BackupDatabase(backup))
@@ -82,6 +83,8 @@ Public Class DatenbankTests
         Dim entry As String = CurrentDBEntry()
         Database = Nothing
         Assert.True(RestoreDatabase(entry, backup))
+        ' The seat taken at the backup is not brought back.
+        Assert.Empty(ParseDBEntry(entry).ConnectionsGet())
         Assert.True(ConnectToRecentDB(entry, True))
         Assert.Equal(1, PartnerCount())
 
@@ -121,6 +124,7 @@ Public Class DatenbankTests
         Database.LoadSystemSettings()
         Database.DBBenutzer = Login()
         Database.InitDB()
+        Database.ClientID = Database.ConnectionAdd()
         AddPartner("A")
 
         Dim backup As String = Path.Combine(Folder, name & ".backup")
@@ -130,6 +134,7 @@ Public Class DatenbankTests
         Dim entry As String = CurrentDBEntry()
         Assert.True(RestoreDatabase(entry, backup))
         Assert.Equal(1, PartnerCount())
+        Assert.Empty(Database.ConnectionsGet())
 
         Database.ServiceRun()
         Assert.True(Database.DBSpecial.DBRefresh(log))
