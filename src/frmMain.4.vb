@@ -495,14 +495,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        If Licence.IsVersionLight() Then
-            Dim q As String = "SELECT COUNT(*) FROM tauschpartner"
-            ' COUNT(*) has no WHERE clause, so killed partners count toward the 50 as well.
-            If Database.DBSpecial.GetDataset(q, False).Tables("table").Rows(0)(0) >= 50 Then
-                MessageBox.Show(ml.getML("message026", CStr(50)), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Exit Sub
-            End If
-        End If
+        If PartnerLimitReached() Then Exit Sub
 
         Dim rg As Integer = rightGroups.rightGroupTauschpartner
         Dim r As Integer = rights.rightCreate

@@ -338,6 +338,22 @@ Public Module mdlDatenbank
 
 #Region "Werkzeuge"
     ''' <summary>
+    ''' Die Light-Version erlaubt höchstens 50 Tauschpartner; ist die Grenze erreicht, kommt
+    ''' message026.
+    ''' </summary>
+    Public Function PartnerLimitReached() As Boolean
+        If Licence.IsVersionLight() Then
+            Dim q As String = "SELECT COUNT(*) FROM tauschpartner"
+            ' COUNT(*) has no WHERE clause, so killed partners count toward the 50 as well.
+            If Database.DBSpecial.GetDataset(q, False).Tables("table").Rows(0)(0) >= 50 Then
+                MessageBox.Show(ml.getML("message026", CStr(50)), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return True
+            End If
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
     ''' SQLite: Kopie der Datei (zwischen den Anweisungen ist sie geschlossen); PostgreSQL: pg_dump.
     ''' </summary>
     Public Function BackupDatabase(ByVal BackupFile As String) As Boolean
@@ -435,6 +451,7 @@ Public Module mdlDatenbank
         Dim rnd As New Random
         Dim tps As New List(Of clsTauschpartner)
         For Each line As String In My.Resources.dummy_TP.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            If PartnerLimitReached() Then Exit For
             Dim f() As String = line.Split(";"c)
             Dim tp As New clsTauschpartner With {.kurzbez = f(0), .bez1 = f(1), .strasse = f(2), .plz = f(3), .ort = f(4)}
             If tp.Update() Then tps.Add(tp)

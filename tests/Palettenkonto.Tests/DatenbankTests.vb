@@ -150,4 +150,20 @@ Public Class DatenbankTests
         ' Mono has no OleDb: the import ends in False (message040) instead of an exception.
         Assert.False(ImportV2Database(mdb))
     End Sub
+
+    <Fact>
+    Public Sub DummyData_StopsAtLightPartnerLimit()
+        Dim main As frmMain = OpenMain()
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO tauschpartner (kurzbez) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 48) SELECT 'P' || i FROM n")
+        Dim messages As Integer = 0
+        Using New DialogAnswerer(Function(f)
+                                     messages += 1
+                                     f.Close()
+                                     Return True
+                                 End Function)
+            main.MnuCreateDummyDataToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal(1, messages)
+        Assert.Equal(50, PartnerCount())
+    End Sub
 End Class
