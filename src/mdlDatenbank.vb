@@ -159,11 +159,13 @@ Public Module mdlDatenbank
     Private Function AskLogin(ByVal Title As String, ByRef Name As String, ByRef Kennwort As String, ByVal WithName As Boolean) As Boolean
         Using frm As New Form With {.Text = Title, .FormBorderStyle = FormBorderStyle.FixedDialog, .StartPosition = FormStartPosition.CenterScreen,
                                     .MinimizeBox = False, .MaximizeBox = False, .ClientSize = New Size(300, 110)}
-            Dim tbName As New TextBox With {.Name = "tbName", .Text = Name, .Location = New Point(10, 10), .Width = 280, .Enabled = WithName}
-            Dim tbKennwort As New TextBox With {.Name = "tbKennwort", .UseSystemPasswordChar = True, .Location = New Point(10, 40), .Width = 280}
+            Dim lblName As New Label With {.Text = ml.getML("addusername"), .Location = New Point(10, 13), .Width = 100}
+            Dim tbName As New TextBox With {.Name = "tbName", .Text = Name, .Location = New Point(115, 10), .Width = 175, .Enabled = WithName}
+            Dim lblKennwort As New Label With {.Text = ml.getML("adduserpassword"), .Location = New Point(10, 43), .Width = 100}
+            Dim tbKennwort As New TextBox With {.Name = "tbKennwort", .UseSystemPasswordChar = True, .Location = New Point(115, 40), .Width = 175}
             Dim btnOK As New Button With {.Name = "btnOK", .Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(130, 75)}
             Dim btnCancel As New Button With {.Name = "btnCancel", .Text = ml.getML("cancel"), .DialogResult = DialogResult.Cancel, .Location = New Point(215, 75)}
-            frm.Controls.AddRange({tbName, tbKennwort, btnOK, btnCancel})
+            frm.Controls.AddRange({lblName, tbName, lblKennwort, tbKennwort, btnOK, btnCancel})
             frm.AcceptButton = btnOK
             frm.CancelButton = btnCancel
             If frm.ShowDialog() <> DialogResult.OK Then Return False

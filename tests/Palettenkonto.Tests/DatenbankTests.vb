@@ -40,12 +40,15 @@ Public Class DatenbankTests
         Assert.Equal(2, tries)
         Assert.Null(Database)
 
+        Dim labels As String = ""
         Using New DialogAnswerer(Function(f)
+                                     labels = String.Join("|", f.Controls.OfType(Of Label).Select(Function(l) l.Text))
                                      DialogAnswerer.Login(f, "LAGER", "lager1")
                                      Return True
                                  End Function)
             Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file, "", "", "", "", True))
         End Using
+        Assert.Equal("Benutzername|Kennwort", labels)
         Assert.Equal(user.key, Database.DBBenutzer.key)
 
         Using New DialogAnswerer(Function(f)
