@@ -33,7 +33,7 @@ Public Class clsDBSQLite : Implements IDBSpecial
             DBConstring = DBConstring & ";Synchronous=OFF"
         End If
         If frmMain.StartParams.ContainsKey("SQLiteJournalPresist") Then
-            DBConstring = DBConstring & ";Journal Mode=PRESIST"
+            DBConstring = DBConstring & ";Journal Mode=Persist"
         End If
         If _IsDBReadOnly Then
             DBConstring = DBConstring & ";Read Only=True"

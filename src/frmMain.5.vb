@@ -34,7 +34,7 @@ Partial Public Class frmMain
                 End If
                 If StartParams.ContainsKey("SQLiteJournalPresist") Then
                     ' The " / " separator is added only when the first option was already written.
-                    param += IIf(param <> "", " / ", "") & "Journal Mode=PRESIST"
+                    param += IIf(param <> "", " / ", "") & "Journal Mode=Persist"
                 End If
 
                 ' Shows only the file name after the last backslash; "D:\x\konto.db" gives

@@ -169,4 +169,16 @@ Public Class DatenbankTests
         Assert.Equal(1, messages)
         Assert.Equal(50, PartnerCount())
     End Sub
+
+    <Fact>
+    Public Sub SQLite_JournalPersistOption()
+        Dim params As Dictionary(Of String, String) = Palettenkonto_v3.My.MyProject.Forms.frmMain.StartParams
+        params("SQLiteJournalPresist") = "True"
+        Try
+            ConnectNewSQLite()
+            Assert.Equal("persist", Database.DBSpecial.GetDataset("PRAGMA journal_mode", False).Tables("table").Rows(0)(0))
+        Finally
+            params.Remove("SQLiteJournalPresist")
+        End Try
+    End Sub
 End Class
