@@ -1257,6 +1257,7 @@ Partial Class frmMain
         '
         'tmrLicenseText
         '
+        Me.tmrLicenseText.Enabled = True
         Me.tmrLicenseText.Interval = 150
         '
         'tmrHintDelay

@@ -1,7 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' Create, connect, log in, back up, restore, vacuum and refresh on SQLite and PostgreSQL.
+''' Create, connect, log in, back up, restore, vacuum and refresh on SQLite and PostgreSQL; the
+''' version 2 import, example data, the journal option and the blinking licence text.
 ''' </summary>
 Public Class DatenbankTests
 
@@ -180,5 +181,17 @@ Public Class DatenbankTests
         Finally
             params.Remove("SQLiteJournalPresist")
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Main_LightBlinks()
+        Dim main As frmMain = OpenMain()
+        Dim visible As Reflection.FieldInfo = GetType(frmMain).GetField("LicenceTextVisible", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim seen As New HashSet(Of Boolean)
+        For i As Integer = 1 To 25
+            Pump(20)
+            seen.Add(visible.GetValue(main))
+        Next
+        Assert.Equal(2, seen.Count)
     End Sub
 End Class
