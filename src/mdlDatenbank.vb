@@ -159,11 +159,13 @@ Public Module mdlDatenbank
     Private Function AskLogin(ByVal Title As String, ByRef Name As String, ByRef Kennwort As String, ByVal WithName As Boolean) As Boolean
         Using frm As New Form With {.Text = Title, .FormBorderStyle = FormBorderStyle.FixedDialog, .StartPosition = FormStartPosition.CenterScreen,
                                     .MinimizeBox = False, .MaximizeBox = False, .ClientSize = New Size(300, 110)}
-            Dim tbName As New TextBox With {.Name = "tbName", .Text = Name, .Location = New Point(10, 10), .Width = 280, .Enabled = WithName}
-            Dim tbKennwort As New TextBox With {.Name = "tbKennwort", .UseSystemPasswordChar = True, .Location = New Point(10, 40), .Width = 280}
+            Dim lblName As New Label With {.Text = ml.getML("addusername"), .Location = New Point(10, 13), .Width = 100}
+            Dim tbName As New TextBox With {.Name = "tbName", .Text = Name, .Location = New Point(115, 10), .Width = 175, .Enabled = WithName}
+            Dim lblKennwort As New Label With {.Text = ml.getML("adduserpassword"), .Location = New Point(10, 43), .Width = 100}
+            Dim tbKennwort As New TextBox With {.Name = "tbKennwort", .UseSystemPasswordChar = True, .Location = New Point(115, 40), .Width = 175}
             Dim btnOK As New Button With {.Name = "btnOK", .Text = "OK", .DialogResult = DialogResult.OK, .Location = New Point(130, 75)}
             Dim btnCancel As New Button With {.Name = "btnCancel", .Text = ml.getML("cancel"), .DialogResult = DialogResult.Cancel, .Location = New Point(215, 75)}
-            frm.Controls.AddRange({tbName, tbKennwort, btnOK, btnCancel})
+            frm.Controls.AddRange({lblName, tbName, lblKennwort, tbKennwort, btnOK, btnCancel})
             frm.AcceptButton = btnOK
             frm.CancelButton = btnCancel
             If frm.ShowDialog() <> DialogResult.OK Then Return False
@@ -338,6 +340,22 @@ Public Module mdlDatenbank
 
 #Region "Werkzeuge"
     ''' <summary>
+    ''' Die Light-Version erlaubt höchstens 50 Tauschpartner; ist die Grenze erreicht, kommt
+    ''' message026.
+    ''' </summary>
+    Public Function PartnerLimitReached() As Boolean
+        If Licence.IsVersionLight() Then
+            Dim q As String = "SELECT COUNT(*) FROM tauschpartner"
+            ' COUNT(*) has no WHERE clause, so killed partners count toward the 50 as well.
+            If Database.DBSpecial.GetDataset(q, False).Tables("table").Rows(0)(0) >= 50 Then
+                MessageBox.Show(ml.getML("message026", CStr(50)), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return True
+            End If
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
     ''' SQLite: Kopie der Datei (zwischen den Anweisungen ist sie geschlossen); PostgreSQL: pg_dump.
     ''' </summary>
     Public Function BackupDatabase(ByVal BackupFile As String) As Boolean
@@ -361,9 +379,12 @@ Public Module mdlDatenbank
             Dim db As clsDatenbank = ParseDBEntry(Entry)
             If db.DBType = clsDatenbank.DBTypes.SQLite Then
                 IO.File.Copy(BackupFile, db.DBName, True)
-                Return True
+            ElseIf Not RunPgTool("pg_restore", "--clean --if-exists -d """ & db.DBName & """ """ & BackupFile & """", db.DBServer, db.DBport, db.DBusername, db.DBpassword) Then
+                Return False
             End If
-            Return RunPgTool("pg_restore", "--clean --if-exists -d """ & db.DBName & """ """ & BackupFile & """", db.DBServer, db.DBport, db.DBusername, db.DBpassword)
+            ' The backup's connections are seats of its time: the restored database starts without them.
+            db.DBSpecial.ExecuteNonQuery("DELETE FROM connections")
+            Return True
         Catch
             Return False
         End Try
@@ -388,26 +409,36 @@ Public Module mdlDatenbank
         If IsNothing(ds) Then ds = OpenAccessDB(SourceDB, csAcess(SourceDB, 2))
         If IsNothing(ds) Then Return False
 
+        ' Version 2 has no booking heads: each movement gets its own, made from the same row's values
+        ' and with the movement's key.
+        Dim kopf As DataTable = Database.DBSpecial.GetDataset("SELECT * FROM bewegungen_kopf WHERE 1 = 0", False).Tables("table")
         Dim statements As New List(Of KeyValuePair(Of String, Dictionary(Of String, Object)))
         For Each source As DataTable In ds.Tables
             Dim target As DataTable = Database.DBSpecial.GetDataset("SELECT * FROM " & source.TableName & " WHERE 1 = 0", False).Tables("table")
             Dim cols As List(Of String) = source.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName.ToLower).Where(Function(c) target.Columns.Contains(c)).ToList
             If cols.Count = 0 Then Continue For
+            Dim heads As List(Of String) = If(source.TableName = "bewegungen", source.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName.ToLower).Where(Function(c) kopf.Columns.Contains(c)).ToList, New List(Of String))
+            If heads.Count > 0 Then cols.Add("bewegungen_kopf_key")
             Dim insert As String = "INSERT INTO " & source.TableName & " (" & String.Join(", ", cols) & ") VALUES (" & String.Join(", ", cols.Select(Function(c) "@" & c)) & ")"
             For Each r As DataRow In source.Rows
                 Dim params As New Dictionary(Of String, Object)
                 For Each c As String In cols
-                    params.Add("@" & c, r(c))
+                    params.Add("@" & c, r(If(c = "bewegungen_kopf_key", "key", c)))
                 Next
                 ' Settings of the old database replace the same keys of the open one.
                 If source.TableName = "system" And params.ContainsKey("@key") Then statements.Add(New KeyValuePair(Of String, Dictionary(Of String, Object))("DELETE FROM system WHERE key = @key", params))
+                If heads.Count > 0 Then statements.Add(New KeyValuePair(Of String, Dictionary(Of String, Object))("INSERT INTO bewegungen_kopf (" & String.Join(", ", heads) & ") VALUES (" & String.Join(", ", heads.Select(Function(c) "@" & c)) & ")", heads.ToDictionary(Function(c) "@" & c, Function(c) r(c))))
                 statements.Add(New KeyValuePair(Of String, Dictionary(Of String, Object))(insert, params))
             Next
         Next
 
         Database.Transaction(True)
         For Each s In statements
-            Database.DBSpecial.ExecuteNonQuery(s.Key, -1, True, True, s.Value)
+            ' A failed insert undoes the whole import.
+            If Not Database.DBSpecial.ExecuteNonQuery(s.Key, -1, True, True, s.Value) And s.Key.StartsWith("INSERT") Then
+                Database.Transaction(False, True)
+                Return False
+            End If
         Next
         Database.Transaction(False)
         Return True
@@ -422,6 +453,7 @@ Public Module mdlDatenbank
         Dim rnd As New Random
         Dim tps As New List(Of clsTauschpartner)
         For Each line As String In My.Resources.dummy_TP.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            If PartnerLimitReached() Then Exit For
             Dim f() As String = line.Split(";"c)
             Dim tp As New clsTauschpartner With {.kurzbez = f(0), .bez1 = f(1), .strasse = f(2), .plz = f(3), .ort = f(4)}
             If tp.Update() Then tps.Add(tp)

@@ -1,7 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' Create, connect, log in, back up, restore, vacuum and refresh on SQLite and PostgreSQL.
+''' Create, connect, log in, back up, restore, vacuum and refresh on SQLite and PostgreSQL; the
+''' version 2 import, example data, the journal option and the blinking licence text.
 ''' </summary>
 Public Class DatenbankTests
 
@@ -40,12 +41,15 @@ Public Class DatenbankTests
         Assert.Equal(2, tries)
         Assert.Null(Database)
 
+        Dim labels As String = ""
         Using New DialogAnswerer(Function(f)
+                                     labels = String.Join("|", f.Controls.OfType(Of Label).Select(Function(l) l.Text))
                                      DialogAnswerer.Login(f, "LAGER", "lager1")
                                      Return True
                                  End Function)
             Assert.True(ConnectToDatabase(clsDatenbank.DBTypes.SQLite, file, "", "", "", "", True))
         End Using
+        Assert.Equal("Benutzername|Kennwort", labels)
         Assert.Equal(user.key, Database.DBBenutzer.key)
 
         Using New DialogAnswerer(Function(f)
@@ -73,6 +77,7 @@ Public Class DatenbankTests
     <Fact>
     Public Sub SQLite_Backup_Restore_Vacuum_Refresh()
         Dim file As String = ConnectNewSQLite()
+        Database.ClientID = Database.ConnectionAdd()
         AddPartner("A")
         Dim backup As String = file & ".backup"
         Assert.True(BackupDatabase(backup))
@@ -82,6 +87,8 @@ Public Class DatenbankTests
         Dim entry As String = CurrentDBEntry()
         Database = Nothing
         Assert.True(RestoreDatabase(entry, backup))
+        ' The seat taken at the backup is not brought back.
+        Assert.Empty(ParseDBEntry(entry).ConnectionsGet())
         Assert.True(ConnectToRecentDB(entry, True))
         Assert.Equal(1, PartnerCount())
 
@@ -121,6 +128,7 @@ Public Class DatenbankTests
         Database.LoadSystemSettings()
         Database.DBBenutzer = Login()
         Database.InitDB()
+        Database.ClientID = Database.ConnectionAdd()
         AddPartner("A")
 
         Dim backup As String = Path.Combine(Folder, name & ".backup")
@@ -130,10 +138,60 @@ Public Class DatenbankTests
         Dim entry As String = CurrentDBEntry()
         Assert.True(RestoreDatabase(entry, backup))
         Assert.Equal(1, PartnerCount())
+        Assert.Empty(Database.ConnectionsGet())
 
         Database.ServiceRun()
         Assert.True(Database.DBSpecial.DBRefresh(log))
         Assert.Equal(1, PartnerCount())
         Database = Nothing
+    End Sub
+
+    <Fact>
+    Public Sub ImportV2_WithoutOleDb_Fails()
+        ConnectNewSQLite()
+        Dim mdb As String = Path.Combine(Folder, "v2.mdb")
+        File.WriteAllText(mdb, "")
+        ' Mono has no OleDb: the import ends in False (message040) instead of an exception.
+        Assert.False(ImportV2Database(mdb))
+    End Sub
+
+    <Fact>
+    Public Sub DummyData_StopsAtLightPartnerLimit()
+        Dim main As frmMain = OpenMain()
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO tauschpartner (kurzbez) WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 48) SELECT 'P' || i FROM n")
+        Dim messages As Integer = 0
+        Using New DialogAnswerer(Function(f)
+                                     messages += 1
+                                     f.Close()
+                                     Return True
+                                 End Function)
+            main.MnuCreateDummyDataToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal(1, messages)
+        Assert.Equal(50, PartnerCount())
+    End Sub
+
+    <Fact>
+    Public Sub SQLite_JournalPersistOption()
+        Dim params As Dictionary(Of String, String) = Palettenkonto_v3.My.MyProject.Forms.frmMain.StartParams
+        params("SQLiteJournalPresist") = "True"
+        Try
+            ConnectNewSQLite()
+            Assert.Equal("persist", Database.DBSpecial.GetDataset("PRAGMA journal_mode", False).Tables("table").Rows(0)(0))
+        Finally
+            params.Remove("SQLiteJournalPresist")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Main_LightBlinks()
+        Dim main As frmMain = OpenMain()
+        Dim visible As Reflection.FieldInfo = GetType(frmMain).GetField("LicenceTextVisible", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim seen As New HashSet(Of Boolean)
+        For i As Integer = 1 To 25
+            Pump(20)
+            seen.Add(visible.GetValue(main))
+        Next
+        Assert.Equal(2, seen.Count)
     End Sub
 End Class
