@@ -79,6 +79,8 @@ Public Class frmDocBrowser
     End Sub
 
     Private Sub frmDocBrowser_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        'Unter Mono kommt Shown auch nach Close in Load, dann nichts mehr tun
+        If IsDisposed Then Exit Sub
         'Monos WebBrowser zeigt keine Ordner an, dort listet lst_docs die Dateien
         If IsNothing(Type.GetType("Mono.Runtime")) Then
             WebBrowser1.Navigate(DocPath)
