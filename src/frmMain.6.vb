@@ -419,7 +419,7 @@ Partial Public Class frmMain
         Dim kopf_key As Integer = GetSelectedKeys(grdKonto, True, "kopf_key")
         If kopf_key = 0 Then Exit Sub
 
-        If Buchung_Open(kopf_key) Then RefreshAll(0, 0, Nothing, kopf_key)
+        If Buchung_Open(kopf_key) Then RefreshAll(0, 0, Nothing, 0)
 
         If frmBuchung.OpenDocumentAfterClose Then
             Dim fdb As New frmDocBrowser

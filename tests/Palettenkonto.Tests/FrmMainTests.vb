@@ -46,4 +46,32 @@ Public Class FrmMainTests
         ' Closing disconnects and frees the seat.
         Assert.Null(Database)
     End Sub
+
+    <Fact>
+    Public Sub EditBooking_KeepsTheCurrentRow()
+        Dim main As frmMain = OpenMain()
+        Dim a As New clsTauschpartner With {.kurzbez = "A"}, b As New clsTauschpartner With {.kurzbez = "B"}
+        Dim eur As New clsLadungstraeger With {.kurzbez = "EUR"}, git As New clsLadungstraeger With {.kurzbez = "GIT"}
+        Assert.True(a.Update() And b.Update() And eur.Update() And git.Update())
+        Database.mainkey = New List(Of Integer) From {a.key}
+        Dim first As New clsBuchung(a.key, b.key, Now, False), second As New clsBuchung(a.key, b.key, Now, False)
+        first.AddBewegung(0, eur.key, 1, 1, 0, 1, "")
+        first.AddBewegung(0, git.key, 1, 1, 0, 1, "")
+        second.AddBewegung(0, eur.key, 2, 1, 0, 1, "")
+        Assert.True(first.UpdateComplete() And second.UpdateComplete())
+        ' The second booking's number is also the key of the first booking's second movement.
+        Assert.Equal(first.bewegungen(1).bewegung_key, second.kopf_key)
+        main.RefreshAll(b.key)
+        main.grdLadungstraeger.SelectAll()
+        main.RefreshAll(b.key, 0, New List(Of Integer), second.bewegungen(0).bewegung_key)
+
+        Using New DialogAnswerer(Function(d)
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            main.mnubewedit.PerformClick()
+        End Using
+        Assert.Equal(second.kopf_key, main.grdKonto.CurrentRow.Cells("kopf_key").Value)
+        Assert.Equal(1, main.grdKonto.SelectedRows.Count)
+    End Sub
 End Class
