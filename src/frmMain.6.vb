@@ -342,6 +342,14 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub grdLadungstraeger_RowPostPaint(sender As Object, e As DataGridViewRowPostPaintEventArgs) Handles grdLadungstraeger.RowPostPaint
+        ' Das Bild des Ladungsträgers (aus RefreshLT) klein im Zeilenkopf, Schloss und Glocke darüber
+        Dim lt_key As Integer = grdLadungstraeger.Rows(e.RowIndex).Cells("key").Value
+        If Not IsNothing(lt_images) AndAlso lt_images.ContainsKey(lt_key) Then
+            Using img As Image = New ImageConverter().ConvertFrom(Convert.FromBase64String(lt_images(lt_key)))
+                Dim f As Double = Math.Min(18 / img.Width, (e.RowBounds.Height - 4) / img.Height)
+                e.Graphics.DrawImage(img, 15, e.RowBounds.Y + 2, CInt(img.Width * f), CInt(img.Height * f))
+            End Using
+        End If
         If grdLadungstraeger.Rows(e.RowIndex).Cells("lock").Value = True Then
             e.Graphics.DrawImage(My.Resources.lock, 15, e.RowBounds.Y + 2)
         End If

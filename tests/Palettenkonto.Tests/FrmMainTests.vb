@@ -48,6 +48,28 @@ Public Class FrmMainTests
     End Sub
 
     <Fact>
+    Public Sub CarrierGrid_ShowsTheCarriersPicture()
+        Dim main As frmMain = OpenMain()
+        Dim lt As New clsLadungstraeger With {.kurzbez = "EUR"}
+        Using bild As New Bitmap(40, 40), g As Graphics = Graphics.FromImage(bild), ms As New IO.MemoryStream
+            g.Clear(Color.Red)
+            bild.Save(ms, Imaging.ImageFormat.Jpeg)
+            lt.image = Convert.ToBase64String(ms.ToArray)
+        End Using
+        Assert.True(lt.Update())
+        main.RefreshAll()
+
+        ' The picture fills the row header beside the current-row mark.
+        Dim grid As DataGridView = main.grdLadungstraeger
+        Using shot As New Bitmap(grid.Width, grid.Height)
+            grid.DrawToBitmap(shot, New Rectangle(0, 0, grid.Width, grid.Height))
+            Dim row As Rectangle = grid.GetRowDisplayRectangle(0, False)
+            Dim p As Color = shot.GetPixel(24, row.Y + row.Height \ 2)
+            Assert.True(p.R > 200 And p.G < 60 And p.B < 60, p.ToString)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub EditBooking_KeepsTheCurrentRow()
         Dim main As frmMain = OpenMain()
         Dim a As New clsTauschpartner With {.kurzbez = "A"}, b As New clsTauschpartner With {.kurzbez = "B"}
