@@ -212,7 +212,7 @@ Module mdlAuswertung
             Else
                 report.Design()
             End If
-            frmMain.LastUsedReport = ReportFile
+            frmMain.LastUsedReport = report.FileName
 
         Catch ex As Exception
             MessageBox.Show(ml.getML("message074", {ReportFile, ex.Message}), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
