@@ -57,7 +57,7 @@ Public Class clsWebbestKontext
         Dim sel = Database.mainkey
         If sel IsNot Nothing Then
             For Each s In sel
-                result.Add(s)
+                If s <> 0 Then result.Add(s)
             Next
         End If
         Return result

@@ -83,6 +83,18 @@ Public Class WebbestTests
         Return Nothing
     End Function
 
+    ''' <summary>
+    ''' Der Wert, den die Vorschau neben einer Bezeichnung zeigt.
+    ''' </summary>
+    Private Shared Function Angabe(ByVal Parent As Control, ByVal Bezeichnung As String) As String
+        For Each c As Control In Parent.Controls
+            If c.Text = Bezeichnung Then Return Parent.Controls(Parent.Controls.IndexOf(c) + 1).Text
+            Dim a As String = Angabe(c, Bezeichnung)
+            If Not IsNothing(a) Then Return a
+        Next
+        Return Nothing
+    End Function
+
     Private Shared Function Gesperrt(ByVal KopfKey As Integer) As Boolean
         Dim b As New clsBuchung
         b.Load(KopfKey)
@@ -120,6 +132,7 @@ Public Class WebbestTests
             ' it locked while open as every other way into frmBuchung does.
             Dim stufe As Integer = 0, warten As Integer = 0
             Dim gesperrtOffen As Boolean = False
+            Dim auswahl As String = Nothing
             Using New DialogAnswerer(Function(f)
                                          If TypeOf f Is frmBuchung Then
                                              gesperrtOffen = Gesperrt(beleg.kopf_key)
@@ -127,6 +140,7 @@ Public Class WebbestTests
                                              f.Close()
                                          ElseIf stufe = 0 Then
                                              stufe = 1
+                                             auswahl = Angabe(f, "Auswahl (Tauschpartner):")
                                              Dim btn As Button = Knopf(f, "Beleg öffnen")
                                              f.BeginInvoke(Sub() btn.PerformClick())
                                          ElseIf stufe = 2 OrElse warten > 20 Then
@@ -139,6 +153,8 @@ Public Class WebbestTests
                 main.webbest_menu.PerformClick()
             End Using
             Assert.Equal(2, stufe)
+            ' Ohne Hauptpartner (mainkey 0) bekommt die Vorschau keine Auswahl.
+            Assert.Equal("(keine)", auswahl)
             Assert.True(gesperrtOffen)
             Assert.False(Gesperrt(beleg.kopf_key))
         Finally
