@@ -159,6 +159,12 @@ Public Class clsEinstellungenDB
         End Set
     End Property
 
+    ''' <summary>
+    ''' Tells the bindings of the dialog that DBcheckIntervall changed, so its label follows the
+    ''' track bar.
+    ''' </summary>
+    Event DBcheckIntervallChanged As EventHandler
+
     Property DBcheckIntervall As Integer
         Get
             Return iDBcheckIntervall
@@ -166,6 +172,7 @@ Public Class clsEinstellungenDB
         Set(ByVal value As Integer)
             iDBcheckIntervall = value
             ChangeSetup()
+            RaiseEvent DBcheckIntervallChanged(Me, EventArgs.Empty)
         End Set
     End Property
     Property BuchungOhneZeit() As Boolean

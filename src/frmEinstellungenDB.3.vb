@@ -69,6 +69,7 @@ Partial Public Class frmEinstellungenDB
 
     Private Sub tb_DBPort_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles tb_DBPort.Validating
         Dim Port As Integer
+        If Not tb_DBPort.Modified Then Exit Sub
 
         ' Non-numeric text counts as 0, so it also falls back to the default port. For example,
         ' "abc" or "0" becomes 9870 and "70000" becomes 65535.
@@ -88,11 +89,11 @@ Partial Public Class frmEinstellungenDB
     End Sub
 
     Private Sub tb_DBIP_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles tb_DBIP.Validating
-        tb_DBIP.Text = CheckIP(tb_DBIP.Text)
+        If tb_DBIP.Modified Then tb_DBIP.Text = CheckIP(tb_DBIP.Text)
     End Sub
 
     Private Sub tb_DBIP2_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles tb_DBIP2.Validating
-        tb_DBIP2.Text = CheckIP(tb_DBIP2.Text)
+        If tb_DBIP2.Modified Then tb_DBIP2.Text = CheckIP(tb_DBIP2.Text)
     End Sub
 
     Private Function CheckIP(Value As String)

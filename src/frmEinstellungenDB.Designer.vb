@@ -348,6 +348,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_DBPort
         '
+        Me.lbl_DBPort.AutoSize = True
         Me.lbl_DBPort.Location = New System.Drawing.Point(388, 24)
         Me.lbl_DBPort.Name = "lbl_DBPort"
         Me.lbl_DBPort.Size = New System.Drawing.Size(68, 13)
@@ -363,6 +364,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_DBIP2
         '
+        Me.lbl_DBIP2.AutoSize = True
         Me.lbl_DBIP2.Location = New System.Drawing.Point(6, 46)
         Me.lbl_DBIP2.Name = "lbl_DBIP2"
         Me.lbl_DBIP2.Size = New System.Drawing.Size(250, 13)
@@ -385,6 +387,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_DBIP
         '
+        Me.lbl_DBIP.AutoSize = True
         Me.lbl_DBIP.Location = New System.Drawing.Point(6, 24)
         Me.lbl_DBIP.Name = "lbl_DBIP"
         Me.lbl_DBIP.Size = New System.Drawing.Size(250, 13)
@@ -1544,6 +1547,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_numfield
         '
+        Me.lbl_numfield.AutoSize = True
         Me.lbl_numfield.Location = New System.Drawing.Point(10, 109)
         Me.lbl_numfield.Name = "lbl_numfield"
         Me.lbl_numfield.Size = New System.Drawing.Size(468, 13)
@@ -1552,6 +1556,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_nummask
         '
+        Me.lbl_nummask.AutoSize = True
         Me.lbl_nummask.Location = New System.Drawing.Point(10, 66)
         Me.lbl_nummask.Name = "lbl_nummask"
         Me.lbl_nummask.Size = New System.Drawing.Size(468, 13)
@@ -1560,6 +1565,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_nextnum
         '
+        Me.lbl_nextnum.AutoSize = True
         Me.lbl_nextnum.Location = New System.Drawing.Point(10, 23)
         Me.lbl_nextnum.Name = "lbl_nextnum"
         Me.lbl_nextnum.Size = New System.Drawing.Size(468, 13)
@@ -1939,6 +1945,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_mobileuser
         '
+        Me.lbl_mobileuser.AutoSize = True
         Me.lbl_mobileuser.Location = New System.Drawing.Point(152, 18)
         Me.lbl_mobileuser.Name = "lbl_mobileuser"
         Me.lbl_mobileuser.Size = New System.Drawing.Size(133, 13)
@@ -1965,6 +1972,7 @@ Partial Class frmEinstellungenDB
         '
         'lbl_mobiletag
         '
+        Me.lbl_mobiletag.AutoSize = True
         Me.lbl_mobiletag.Location = New System.Drawing.Point(6, 18)
         Me.lbl_mobiletag.Name = "lbl_mobiletag"
         Me.lbl_mobiletag.Size = New System.Drawing.Size(133, 13)

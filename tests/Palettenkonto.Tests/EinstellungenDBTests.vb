@@ -1,8 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' The database settings dialog's jobs through clsEinstellungenDB, the user and group collections,
-''' the trash and the archive functions (the dialog itself sits behind the light licence).
+''' The database settings dialog's jobs through the dialog and clsEinstellungenDB, the user and
+''' group collections, the trash and the archive functions.
 ''' </summary>
 Public Class EinstellungenDBTests
 
@@ -17,6 +17,19 @@ Public Class EinstellungenDBTests
         s.Load()
         Return s
     End Function
+
+    ''' <summary>
+    ''' The dialog as the main window's menu opens it, shown without the modal loop.
+    ''' </summary>
+    Private Shared Sub WithDialog(ByVal Job As Action(Of frmEinstellungenDB))
+        Dim f As frmEinstellungenDB = Palettenkonto_v3.My.MyProject.Forms.frmEinstellungenDB
+        f.Show()
+        Try
+            Job(f)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 
     <Fact>
     Public Sub Settings_SavedAndReadBack()
@@ -160,6 +173,54 @@ Public Class EinstellungenDBTests
         For Each c As String In {"Eingang", "Ausgang", "Saldo", "Bestand"}
             Assert.Equal(CInt(before(c)), CInt(after(c)))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Mono validates every field on closing: an untouched dialog closes without the question
+    ''' about lost changes, and OK saves no address or port nobody typed.
+    ''' </summary>
+    <Fact>
+    Public Sub UntouchedDialog_ClosesWithoutQuestion_AndSavesNothing()
+        ConnectNewSQLite()
+        Dim asked As Boolean = False
+        Using New DialogAnswerer(Function(d)
+                                     asked = True
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            WithDialog(Sub(f) f.btnexit.PerformClick())
+            WithDialog(Sub(f) f.btnok.PerformClick())
+        End Using
+        Assert.False(asked)
+        Database.LoadSystemSettings()
+        Assert.Equal("", Database.SettingsGetString("DBIP2"))
+        Assert.Equal(0, Database.SettingsGetInt("DBPort"))
+    End Sub
+
+    <Fact>
+    Public Sub IntervalLabel_FollowsTheTrackBar()
+        ConnectNewSQLite()
+        WithDialog(Sub(f)
+                       f.tbDBIntervall.Value = f.tbDBIntervall.Maximum
+                       Assert.Equal(f.tbDBIntervall.Maximum.ToString, f.lblDBIntervallInfo.Text)
+                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono a label lower than its text draws nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub Labels_AreHighEnoughForTheirText()
+        ConnectNewSQLite()
+        WithDialog(Sub(f)
+                       Dim all As New List(Of Control) From {f}
+                       Dim i As Integer = 0
+                       Do While i < all.Count
+                           all.AddRange(all(i).Controls.Cast(Of Control))
+                           i += 1
+                       Loop
+                       Assert.Empty(all.OfType(Of Label).Where(Function(l) l.Height < l.PreferredHeight).Select(Function(l) l.Name))
+                   End Sub)
     End Sub
 
 End Class
