@@ -540,6 +540,12 @@ Partial Public Class frmEinstellungenDB
             Me.tmpEinstellungen.MyBenutzergruppe.KilledBenutzerGruppe.add(grp)
         End If
         Me.tmpEinstellungen.MyBenutzergruppe.BenutzerGruppe.Remove(grp)
+        ' Its members leave it too, or the merged rights would still look the group up.
+        Dim prnt As New clsParent2(grp.Key, RelationModes.GroupIsParent, tmpEinstellungen.RelUserGruppen)
+        For Each el As clsElement In prnt.InElements
+            prnt.KillElement(el.Key)
+        Next
+        Call RefreshAllUserStates()
 
         FillGroupTreeView("")
         ' Removing a group changes the collection directly, so the flag is set by hand.

@@ -223,4 +223,37 @@ Public Class EinstellungenDBTests
                    End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A deleted group lets its members go, so ticking a right of another group, which merges
+    ''' the rights of every grouped user, finds no missing group.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletedGroup_LetsItsMembersGo()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.MyBenutzergruppe.BenutzerGruppe.Add(New clsBenutzergruppe(0, "Lager", Nothing))
+        s.MyBenutzergruppe.BenutzerGruppe.Add(New clsBenutzergruppe(0, "Buero", Nothing))
+        Dim user As New clsBenutzer(0, "lager1", "geheim")
+        s.MyBenutzer.Benutzer.add(user)
+        s.UpdateAll()
+        s.Load()
+        Dim lager As clsBenutzergruppe = s.MyBenutzergruppe.BenutzerGruppe.List.Single(Function(g) g.Groupname = "Lager")
+        Call New clsParent2(lager.Key, RelationModes.GroupIsParent, s.RelUserGruppen).AddElement(user.key)
+        s.UpdateAll()
+
+        WithDialog(Sub(f)
+                       f.tabSetup.SelectedTab = f._setupUser
+                       f.tabUserGroups.SelectedTab = f._tabuggroup
+                       f.tvGruppen.SelectedNode = f.tvGruppen.Nodes(lager.Key.ToString)
+                       ' Behind the licence the dialog enables the group tab and, for a selected
+                       ' group, its delete button.
+                       f.tabUserGroups.Enabled = True
+                       f.btnkillusergroup.Enabled = True
+                       f.btnkillusergroup.PerformClick()
+                       Dim buero As TreeNode = f.tvGruppen.Nodes.Cast(Of TreeNode).Single
+                       buero.Nodes.Cast(Of TreeNode).First(Function(n) n.Name.StartsWith("rightGroup")).Nodes(0).Checked = True
+                       Assert.Empty(New clsParent2(user.key, RelationModes.TypeIsParent, f.tmpEinstellungen.RelUserGruppen).InElements)
+                   End Sub)
+    End Sub
+
 End Class
