@@ -137,6 +137,11 @@ Public Class frmBuchung
 
                 'CB Userfield auffüllen
                 If Not Database.DBSpecial.ISDBReadOnly Then Fill_Userfield(i, flp.Controls.Item("cbuserfield" & i), buchung(page).tp1.key, buchung(page).tp2.key)
+                ' "Eingabe aus der Auswahl ergänzen": typed input is completed from the list.
+                If Database.SettingsGetString("userfield" & i & "_FillFromSelection") = "1" Then
+                    cb.AutoCompleteSource = AutoCompleteSource.ListItems
+                    cb.AutoCompleteMode = AutoCompleteMode.Append
+                End If
             End If
 
             If Database(i) = clsEinstellungenDB.UserfieldFillTypes.Userlist Then

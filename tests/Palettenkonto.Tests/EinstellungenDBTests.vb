@@ -256,4 +256,25 @@ Public Class EinstellungenDBTests
                    End Sub)
     End Sub
 
+    <Fact>
+    Public Sub FillFromSelection_CompletesTheBookingsUserfield()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.userfield_active(1) = True
+        s(1) = clsEinstellungenDB.UserfieldFillTypes.Userlist
+        s.Userfield_FillFromSelection(1) = True
+        s.UpdateAll()
+        Database.LoadSystemSettings()
+        Dim f As frmBuchung = Palettenkonto_v3.My.MyProject.Forms.frmBuchung
+        f.buchung(0) = New clsBuchung(NewPartner("A"), NewPartner("B"), Now, False)
+        f.Show()
+        Pump()
+        Try
+            Assert.Equal(AutoCompleteSource.ListItems, f.cbuserfield1.AutoCompleteSource)
+            Assert.Equal(AutoCompleteMode.Append, f.cbuserfield1.AutoCompleteMode)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
