@@ -15,6 +15,9 @@ Partial Public Class frmEinstellungenDB
             Exit Sub
         End If
 
+        ' The device is saved only when its QR code can be shown.
+        If Not CheckMobileAddress(False, False) Then Exit Sub
+
         ' An unchecked max date gives the connection an end date of 31 Dec 9870, so it never shows
         ' as expired in the grid.
         Dim MobileCon As New clsMobileconnection(cb_mobileuser.SelectedItem, tb_mobiletag.Text,
@@ -33,10 +36,11 @@ Partial Public Class frmEinstellungenDB
 
     End Sub
 
-    Private Sub ShowMobileBarcode(MobileCon As clsMobileconnection)
-
-        Dim useip1 As Boolean = False
-        Dim useip2 As Boolean = False
+    ''' <summary>
+    ''' An address is usable with http:// or https:// and a host after it. Shows message085 and
+    ''' returns False unless one address is usable and the port lies in 1 to 65535.
+    ''' </summary>
+    Private Function CheckMobileAddress(ByRef useip1 As Boolean, ByRef useip2 As Boolean) As Boolean
 
         If (tmpEinstellungen.DBIP.ToLower.StartsWith("http://") And tmpEinstellungen.DBIP.Length > 7) Or
            (tmpEinstellungen.DBIP.ToLower.StartsWith("https://") And tmpEinstellungen.DBIP.Length > 8) Then
@@ -53,8 +57,18 @@ Partial Public Class frmEinstellungenDB
         If Not useip1 And Not useip2 Or (tmpEinstellungen.DBPort < 1 Or tmpEinstellungen.DBPort > 65535) Then
             MessageBox.Show(ml.getML("message085"), My.Application.Info.Title, MessageBoxButtons.OK,
                             MessageBoxIcon.Information)
-            Exit Sub
+            Return False
         End If
+
+        Return True
+    End Function
+
+    Private Sub ShowMobileBarcode(MobileCon As clsMobileconnection)
+
+        Dim useip1 As Boolean = False
+        Dim useip2 As Boolean = False
+
+        If Not CheckMobileAddress(useip1, useip2) Then Exit Sub
 
         Dim dict As New Dictionary(Of String, String)
         dict.Add("benutzer", MobileCon.Benutzername)

@@ -277,4 +277,26 @@ Public Class EinstellungenDBTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A mobile device without a usable address is refused before it is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub MobileDevice_WithoutAddress_IsNotSaved()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.MyBenutzer.Benutzer.add(New clsBenutzer(0, "fahrer", "geheim"))
+        s.UpdateAll()
+        Using New DialogAnswerer(Function(d)
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            WithDialog(Sub(f)
+                           f.tabSetup.SelectedTab = f._setupMobile
+                           f.cb_mobileuser.SelectedIndex = 0
+                           f.btnaddmobile.PerformClick()
+                       End Sub)
+        End Using
+        Assert.Empty(Database.MobilConLoadAll)
+    End Sub
+
 End Class
