@@ -1,8 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' The database settings dialog's jobs through clsEinstellungenDB, the user and group collections,
-''' the trash and the archive functions (the dialog itself sits behind the light licence).
+''' The database settings dialog's jobs through the dialog and clsEinstellungenDB, the user and
+''' group collections, the trash and the archive functions.
 ''' </summary>
 Public Class EinstellungenDBTests
 
@@ -17,6 +17,19 @@ Public Class EinstellungenDBTests
         s.Load()
         Return s
     End Function
+
+    ''' <summary>
+    ''' The dialog as the main window's menu opens it, shown without the modal loop.
+    ''' </summary>
+    Private Shared Sub WithDialog(ByVal Job As Action(Of frmEinstellungenDB))
+        Dim f As frmEinstellungenDB = Palettenkonto_v3.My.MyProject.Forms.frmEinstellungenDB
+        f.Show()
+        Try
+            Job(f)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 
     <Fact>
     Public Sub Settings_SavedAndReadBack()
@@ -160,6 +173,130 @@ Public Class EinstellungenDBTests
         For Each c As String In {"Eingang", "Ausgang", "Saldo", "Bestand"}
             Assert.Equal(CInt(before(c)), CInt(after(c)))
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Mono validates every field on closing: an untouched dialog closes without the question
+    ''' about lost changes, and OK saves no address or port nobody typed.
+    ''' </summary>
+    <Fact>
+    Public Sub UntouchedDialog_ClosesWithoutQuestion_AndSavesNothing()
+        ConnectNewSQLite()
+        Dim asked As Boolean = False
+        Using New DialogAnswerer(Function(d)
+                                     asked = True
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            WithDialog(Sub(f) f.btnexit.PerformClick())
+            WithDialog(Sub(f) f.btnok.PerformClick())
+        End Using
+        Assert.False(asked)
+        Database.LoadSystemSettings()
+        Assert.Equal("", Database.SettingsGetString("DBIP2"))
+        Assert.Equal(0, Database.SettingsGetInt("DBPort"))
+    End Sub
+
+    <Fact>
+    Public Sub IntervalLabel_FollowsTheTrackBar()
+        ConnectNewSQLite()
+        WithDialog(Sub(f)
+                       f.tbDBIntervall.Value = f.tbDBIntervall.Maximum
+                       Assert.Equal(f.tbDBIntervall.Maximum.ToString, f.lblDBIntervallInfo.Text)
+                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono a label lower than its text draws nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub Labels_AreHighEnoughForTheirText()
+        ConnectNewSQLite()
+        WithDialog(Sub(f)
+                       Dim all As New List(Of Control) From {f}
+                       Dim i As Integer = 0
+                       Do While i < all.Count
+                           all.AddRange(all(i).Controls.Cast(Of Control))
+                           i += 1
+                       Loop
+                       Assert.Empty(all.OfType(Of Label).Where(Function(l) l.Height < l.PreferredHeight).Select(Function(l) l.Name))
+                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A deleted group lets its members go, so ticking a right of another group, which merges
+    ''' the rights of every grouped user, finds no missing group.
+    ''' </summary>
+    <Fact>
+    Public Sub DeletedGroup_LetsItsMembersGo()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.MyBenutzergruppe.BenutzerGruppe.Add(New clsBenutzergruppe(0, "Lager", Nothing))
+        s.MyBenutzergruppe.BenutzerGruppe.Add(New clsBenutzergruppe(0, "Buero", Nothing))
+        Dim user As New clsBenutzer(0, "lager1", "geheim")
+        s.MyBenutzer.Benutzer.add(user)
+        s.UpdateAll()
+        s.Load()
+        Dim lager As clsBenutzergruppe = s.MyBenutzergruppe.BenutzerGruppe.List.Single(Function(g) g.Groupname = "Lager")
+        Call New clsParent2(lager.Key, RelationModes.GroupIsParent, s.RelUserGruppen).AddElement(user.key)
+        s.UpdateAll()
+
+        WithDialog(Sub(f)
+                       f.tabSetup.SelectedTab = f._setupUser
+                       f.tabUserGroups.SelectedTab = f._tabuggroup
+                       f.tvGruppen.SelectedNode = f.tvGruppen.Nodes(lager.Key.ToString)
+                       ' Behind the licence the dialog enables the group tab and, for a selected
+                       ' group, its delete button.
+                       f.tabUserGroups.Enabled = True
+                       f.btnkillusergroup.Enabled = True
+                       f.btnkillusergroup.PerformClick()
+                       Dim buero As TreeNode = f.tvGruppen.Nodes.Cast(Of TreeNode).Single
+                       buero.Nodes.Cast(Of TreeNode).First(Function(n) n.Name.StartsWith("rightGroup")).Nodes(0).Checked = True
+                       Assert.Empty(New clsParent2(user.key, RelationModes.TypeIsParent, f.tmpEinstellungen.RelUserGruppen).InElements)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FillFromSelection_CompletesTheBookingsUserfield()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.userfield_active(1) = True
+        s(1) = clsEinstellungenDB.UserfieldFillTypes.Userlist
+        s.Userfield_FillFromSelection(1) = True
+        s.UpdateAll()
+        Database.LoadSystemSettings()
+        Dim f As frmBuchung = Palettenkonto_v3.My.MyProject.Forms.frmBuchung
+        f.buchung(0) = New clsBuchung(NewPartner("A"), NewPartner("B"), Now, False)
+        f.Show()
+        Pump()
+        Try
+            Assert.Equal(AutoCompleteSource.ListItems, f.cbuserfield1.AutoCompleteSource)
+            Assert.Equal(AutoCompleteMode.Append, f.cbuserfield1.AutoCompleteMode)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A mobile device without a usable address is refused before it is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub MobileDevice_WithoutAddress_IsNotSaved()
+        ConnectNewSQLite()
+        Dim s As clsEinstellungenDB = Loaded()
+        s.MyBenutzer.Benutzer.add(New clsBenutzer(0, "fahrer", "geheim"))
+        s.UpdateAll()
+        Using New DialogAnswerer(Function(d)
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            WithDialog(Sub(f)
+                           f.tabSetup.SelectedTab = f._setupMobile
+                           f.cb_mobileuser.SelectedIndex = 0
+                           f.btnaddmobile.PerformClick()
+                       End Sub)
+        End Using
+        Assert.Empty(Database.MobilConLoadAll)
     End Sub
 
 End Class
