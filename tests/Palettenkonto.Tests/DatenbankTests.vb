@@ -115,19 +115,8 @@ Public Class DatenbankTests
 
     <Fact>
     Public Sub PostgreSQL_Create_Connect_Backup_Restore_Vacuum_Refresh()
-        InitLanguage()
-        Dim name As String = "pkto_test_" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Dim host As String = PGSetting("HOST", "127.0.0.1"), port As String = PGSetting("PORT", "5432")
-        Dim user As String = PGSetting("USER", "pkto"), pw As String = PGSetting("PASSWORD", "pkto")
-        Dim log As String = ""
-        ' The light licence refuses PostgreSQL in ConnectToDatabase, so the test builds the database object itself.
-        Assert.True(New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, host, port, user, pw).DBSpecial.DBCreate(log))
-        Assert.Equal("", log)
-        Database = New clsDatenbank(clsDatenbank.DBTypes.PostgreSQL, name, host, port, user, pw)
+        Dim name As String = ConnectNewPostgreSQL()
         Assert.Equal("", Database.DBSpecial.TestConnection())
-        Database.LoadSystemSettings()
-        Database.DBBenutzer = Login()
-        Database.InitDB()
         Database.ClientID = Database.ConnectionAdd()
         AddPartner("A")
 
@@ -141,9 +130,10 @@ Public Class DatenbankTests
         Assert.Empty(Database.ConnectionsGet())
 
         Database.ServiceRun()
+        Dim log As String = ""
         Assert.True(Database.DBSpecial.DBRefresh(log))
         Assert.Equal(1, PartnerCount())
-        Database = Nothing
+        DropPostgreSQL(name)
     End Sub
 
     <Fact>

@@ -73,8 +73,8 @@ Public Module TestDB
     End Function
 
     ''' <summary>
-    ''' A new PostgreSQL database, connected as DatenbankTests does: the light licence refuses
-    ''' PostgreSQL in ConnectToDatabase.
+    ''' A new PostgreSQL database, connected by building the database object itself: the light
+    ''' licence refuses PostgreSQL in ConnectToDatabase.
     ''' </summary>
     Public Function ConnectNewPostgreSQL() As String
         InitLanguage()
