@@ -18,9 +18,9 @@ Public Class MultiLanguage
     ''' <returns>the language</returns>
     Public Function getSavedLang(Optional sFile As String = "") As String
         If sFile = "" Then
-            Return IO.File.ReadAllLines(gLangFile, System.Text.Encoding.UTF7)(0)
+            Return IO.File.ReadAllLines(gLangFile)(0)
         Else
-            Return IO.File.ReadAllLines(sFile, System.Text.Encoding.UTF7)(0)
+            Return IO.File.ReadAllLines(sFile)(0)
         End If
     End Function
 
@@ -37,7 +37,7 @@ Public Class MultiLanguage
             langList.Add("Error")
             Return langList
         End If
-        Dim tmpFile() As String = IO.File.ReadAllLines(sFile, System.Text.Encoding.UTF7)
+        Dim tmpFile() As String = IO.File.ReadAllLines(sFile)
         For i = 0 To UBound(tmpFile)
             ' Every line starting with ";[" is a language header. "//" comments are cut off, and
             ' the rest of the line is kept as the name, with no trimming.
@@ -91,9 +91,9 @@ Public Class MultiLanguage
             Dim textLangFile() As String = IO.File.ReadAllLines(gLangFile)
             Dim langposStart As Integer = -1
             For i = 1 To UBound(textLangFile)
-                ' This is a prefix match without Exit, so the last header starting with gLang
-                ' wins. "Eng" would also match ";[English".
-                If textLangFile(i).StartsWith(";[" & gLang) Then
+                ' The header must name gLang exactly, optionally followed by a "//" comment.
+                ' There is no Exit, so if a header appears twice the last one wins.
+                If textLangFile(i) = ";[" & gLang OrElse textLangFile(i).StartsWith(";[" & gLang & "//") Then
                     langposStart = i
                 End If
             Next
@@ -104,8 +104,8 @@ Public Class MultiLanguage
                 ' found.
                 If textLangFile(i).EndsWith("];") Then Return "Text not found '" & sExpression & "'"
                 If Not textLangFile(i).StartsWith("//") Then 'Ignoriert Kommentare
-                    Dim tmpArr() As String = Split(textLangFile(i), "=")
-                    ' Only the text between the first and second "=" is used. A matching line with
+                    Dim tmpArr() As String = Split(textLangFile(i), "=", 2)
+                    ' Everything after the first "=" is used. A matching line with
                     ' no "=" throws and comes back as "Error6".
                     If Trim(tmpArr(0)) = Trim(sExpression) Then
                         Dim tmpInt As Integer = tmpArr(1).indexOf("//")
@@ -139,7 +139,7 @@ Public Class MultiLanguage
         If tmpString.ToString = "" Then Return -1
 
         Dim fc As Integer = 0
-        Dim fc2 As Integer = 0
+        Dim fc2 As Integer = -1
         Dim gz As Integer = 0
         Do
             fc2 = tmpString.indexOf(";[", fc2 + 1)
@@ -151,7 +151,7 @@ Public Class MultiLanguage
             gz += 1
             If gz > 1000 Then Exit Do
         Loop
-        Return fc + 1
+        Return fc
     End Function
 
     ''' <summary>
@@ -374,7 +374,7 @@ Public Class MultiLanguage
                         c.Text = ""
                         Dim val() As String = c.Name.ToString.Split("_")
                         Dim retval As String = ml.getML(val(0).Substring(3))
-                        retval = IIf(retval = "Error4", "", retval)
+                        retval = IIf(retval = "Error5" OrElse retval.StartsWith("Text not found '"), "", retval)
                         Dim toolTip1 As New ToolTip()
                         toolTip1.SetToolTip(c, retval)
                     End If
@@ -390,7 +390,7 @@ Public Class MultiLanguage
                     Else
                         c.Text = ""
                         Dim retval As String = ml.getML(c.Name.ToString.Substring(2))
-                        retval = IIf(retval = "Error4", "", retval)
+                        retval = IIf(retval = "Error5" OrElse retval.StartsWith("Text not found '"), "", retval)
                         Dim toolTip1 As New ToolTip()
                         toolTip1.SetToolTip(c, retval)
                     End If
@@ -406,7 +406,7 @@ Public Class MultiLanguage
                     Else
                         c.Text = ""
                         Dim retval As String = ml.getML(c.Name.ToString.Substring(2))
-                        retval = IIf(retval = "Error4", "", retval)
+                        retval = IIf(retval = "Error5" OrElse retval.StartsWith("Text not found '"), "", retval)
                         Dim toolTip1 As New ToolTip()
                         toolTip1.SetToolTip(c, retval)
                     End If
@@ -415,12 +415,12 @@ Public Class MultiLanguage
 
             'GroupBoxes
             If c.GetType().Name = "GroupBox" Then
+                'Call Recursive
+                Language_Set(c)
                 If c.Name.ToString.Contains("gb_") Then
                     Dim val() As String = c.Name.ToString.Split("_")
                     c.Text = ml.getML(val(1))
                 End If
-                'Call Recursive
-                Language_Set(c)
             End If
 
             'TabControls
