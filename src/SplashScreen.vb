@@ -93,6 +93,7 @@ Public NotInheritable Class SplashScreen
     ''' </summary>
     Private Sub HideLogo(sender As Object, e As System.EventArgs) Handles lblAuthor.MouseLeave, picLogo.MouseLeave
         If IsNothing(Me.Controls("logopic")) Then Exit Sub
+        If CType(Me.Controls("logopic"), PictureBox).Image IsNot Nothing Then CType(Me.Controls("logopic"), PictureBox).Image.Dispose()
         Me.Controls("logopic").Dispose()
     End Sub
 
