@@ -287,18 +287,17 @@ Public Class clsBuchung
 
             If UpdateKopf(True) = True Then
                 If UpdateBewegungen(True) = False Then
-                    ' On a failed save the whole booking is deleted rather than left
-                    ' half-written. The transaction is closed with the same call as on
-                    ' success.
+                    ' On a failed save the transaction is rolled back, so the stored
+                    ' booking is left as it was before the save.
                     DeleteBuchung(True)
                     Database.CleanVerwaisteDaten(True)
-                    Database.Transaction(False, False)
+                    Database.Transaction(False, True)
                     Return False
                 End If
             Else
                 DeleteBuchung(True)
                 Database.CleanVerwaisteDaten(True)
-                Database.Transaction(False, False)
+                Database.Transaction(False, True)
                 Return False
             End If
             Database.Transaction(False, False)
