@@ -114,6 +114,8 @@ Public Class clsDBPostgreSQL
             ' LogText is replaced here, not appended to.
             LogText = Err.Description & vbCr & vbLf
             Err.Clear()
+            cmd.Dispose()
+            oConn.Dispose()
             Return False
         End Try
         cmd.Connection.Close()
@@ -148,10 +150,12 @@ Public Class clsDBPostgreSQL
     Public Function GetDataset(stm As String, Optional SubpressPostgreNestedLoops As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As DataSet Implements IDBSpecial.GetDataset
         ' An empty statement gives an empty DataSet without touching the database.
         If stm = "" Then Return New DataSet()
+        Dim bOpened As Boolean = False
         Try
             Dim ds As New DataSet
 
             DBConnection.Open()
+            bOpened = True
             If SubpressPostgreNestedLoops Then
                 ' The adapter opens its own connection from constring, so the SET applies to that
                 ' session for this batch only.
@@ -176,6 +180,7 @@ Public Class clsDBPostgreSQL
         Catch ex As Exception
             HandleDBError(System.Reflection.MethodBase.GetCurrentMethod().Name,
                 Err.Number, Err.Description, stm, sDBName & "@" & sDBserver & ":" & sDBport, "PostgreSQL", _ServerVersion)
+            If bOpened Then DBConnection.Close()
             ' On error this returns Nothing, not an empty DataSet.
             Return Nothing
         End Try
@@ -190,11 +195,13 @@ Public Class clsDBPostgreSQL
         End If
 
         DBConnection.Open()
-        Dim da As NpgsqlDataAdapter = New NpgsqlDataAdapter(stm, constring)
-        da.Fill(ds, tablename)
-        da = Nothing
-
-        DBConnection.Close()
+        Try
+            Dim da As NpgsqlDataAdapter = New NpgsqlDataAdapter(stm, constring)
+            da.Fill(ds, tablename)
+            da = Nothing
+        Finally
+            DBConnection.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -202,13 +209,16 @@ Public Class clsDBPostgreSQL
     ''' means the caller already opened the connection. stayopen=True leaves it open.
     ''' </summary>
     Public Function ExecuteNonQuery(stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional stayopen As Boolean = False, Optional isopen As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As Boolean Implements IDBSpecial.ExecuteNonQuery
+        Dim bOpened As Boolean = False
+        Dim sqlcommand As Object = Nothing
         Try
             Dim idbc As NpgsqlConnection = DBConnection
             If isopen = True Then
             Else
                 idbc.Open()
+                bOpened = True
             End If
-            Dim sqlcommand As Object = New NpgsqlCommand(stm, DBConnection)
+            sqlcommand = New NpgsqlCommand(stm, DBConnection)
             AddParameters(sqlcommand, Params)
             Dim iNumAffectedRows As Long = sqlcommand.ExecuteNonQuery()
 
@@ -240,6 +250,8 @@ Public Class clsDBPostgreSQL
             If iNumAffectedRows > 0 Then Return True Else Return False
         Catch
             HandleDBError(System.Reflection.MethodBase.GetCurrentMethod().Name, Err.Number, Err.Description, stm, sDBName & "@" & sDBserver & ":" & sDBport, "PostgreSQL", _ServerVersion)
+            If sqlcommand IsNot Nothing Then sqlcommand.Dispose()
+            If bOpened And Not stayopen Then DBConnection.Close()
             Return False
         End Try
     End Function
