@@ -421,7 +421,9 @@ Public Class clsFilter
         Dim sqlFilterfields As String = ""
 
         ' A non-numeric booking number becomes "key = 0" rather than being quoted into the SQL.
-        sqlFilterfields &= IIf(IsFilterFieldActive(FilterFelder.buchungnr), " AND bewegungen_kopf.key = " & IIf(IsNumeric(Buchungnr), Buchungnr, 0), "")
+        Dim BuchungKey As Long = 0
+        Long.TryParse(Buchungnr, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, BuchungKey)
+        sqlFilterfields &= IIf(IsFilterFieldActive(FilterFelder.buchungnr), " AND bewegungen_kopf.key = " & BuchungKey, "")
         sqlFilterfields &= IIf(IsFilterFieldActive(FilterFelder.belegnr), " AND bewegungen_kopf.belegnr " & strLike & " '" & SQLConform(Belegnr) & "'", "")
         sqlFilterfields &= IIf(IsFilterFieldActive(FilterFelder.comment), " AND bewegungen.bemerkung " & strLike & " '" & SQLConform(Comment) & "'", "")
         sqlFilterfields &= IIf(IsFilterFieldActive(FilterFelder.text), " AND bewegungen_kopf.text " & strLike & " '" & SQLConform(Text) & "'", "")
