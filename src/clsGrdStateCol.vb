@@ -35,7 +35,7 @@ Public Class clsGrdStateCol
         For Each keyValPair As KeyValuePair(Of String, String) In Database.SystemSettings
             ' Keys look like "grdName|benutzerkey_N". The grid name is the part before the first
             ' "|".
-            If keyValPair.Key.ToLower.StartsWith("grd") And keyValPair.Key.ToLower.Contains("|benutzerkey_" & Database.DBBenutzer.key) Then
+            If keyValPair.Key.ToLower.StartsWith("grd") And keyValPair.Key.ToLower.EndsWith("|benutzerkey_" & Database.DBBenutzer.key) Then
                 Dim fullName As String = Split(keyValPair.Key, "|")(0).ToLower
                 AddColStates(fullName, keyValPair.Value)
             End If
