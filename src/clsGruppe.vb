@@ -239,6 +239,7 @@ Public Class clsGrouprelationsForElements
 
             Return True
         Catch ex As Exception
+            Database.Transaction(False, True)
             Return False
         End Try
     End Function
@@ -298,9 +299,9 @@ Friend Class clsGrouprelationsForGroups
             Dim StrSQL As String = ""
             clsGrouprelationBase.CleanGarbageInDB()
 
-            StrSQL = "DELETE FROM grouprelations WHERE type = '" & MyBase.Type.ToString & "' AND type_key = " & iTypeKey
-            Database.DBSpecial.ExecuteNonQuery(StrSQL, -1, False, False)
             Database.Transaction(True, False)
+            StrSQL = "DELETE FROM grouprelations WHERE type = '" & MyBase.Type.ToString & "' AND type_key = " & iTypeKey
+            Database.DBSpecial.ExecuteNonQuery(StrSQL, -1, True, True)
             For Each elem In colInKey
                 StrSQL = "INSERT INTO grouprelations (type, type_key, group_key) VALUES " & _
                          "('" & MyBase.Type.ToString & "', " & iTypeKey & ", " & elem & ")"
@@ -310,6 +311,7 @@ Friend Class clsGrouprelationsForGroups
 
             Return True
         Catch ex As Exception
+            Database.Transaction(False, True)
             Return False
         End Try
     End Function
