@@ -67,6 +67,7 @@ Public Class clsHash
 		Dim Ueberg As String = ""
 		Dim myret As String = ""
 
+		Try
 		Select Case Hash
 			Case HASH.MD5
 				Dim objMD5 As New Security.Cryptography.MD5CryptoServiceProvider
@@ -92,7 +93,9 @@ Public Class clsHash
             Case Else
 
 		End Select
+		Finally
 		fs.Close()
+		End Try
 		For n As Integer = 0 To arr2.Length - 1
 			Ueberg = Hex(arr2(n))
 			If Len(Ueberg) = 1 Then
