@@ -149,6 +149,7 @@ Public Class clsParent
 
             Return True
         Catch ex As Exception
+            If Not Intransaction Then Call Database.Transaction(False, True)
             Return False
         End Try
     End Function
