@@ -88,7 +88,7 @@ Public Class clsSignatur
                 Return True
             End If
         Catch
-
+            Throw
         End Try
 
         Return False
