@@ -85,6 +85,7 @@ Public Class clsValidate
             For Each relevantKey As Integer In bewegung_keys.Distinct.ToList
                 list_keys &= IIf(list_keys <> "", "," & relevantKey, relevantKey)
             Next
+            If list_keys = "" Then Return True
 
             '//Bewegungen setzen
             Dim sql As String = "UPDATE bewegungen " & _
