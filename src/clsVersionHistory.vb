@@ -64,7 +64,8 @@ Public Class clsVersionHistory
         If Not SkipDBHistory Then
             If IsVersionHistoryInDB() Then
                 If IsVersionHistoryFromDBFresh() Then
-                    History = New COLVersionHistory(Database.SettingsGetString("VersionHistoryXML"))
+                    _HistoryXML = Database.SystemGetString("VersionHistoryXML")
+                    History = New COLVersionHistory(_HistoryXML)
                     _ErrText = ""
                     Exit Sub
                 End If
