@@ -7,6 +7,7 @@ Public Class frmAutoSort
     Private LogText As String
     Private SortAborted As Boolean = False
     Private SortInProgress As Boolean = False
+    Private CloseAfterSort As Boolean = False
 
     Private Sub frmAutoSort_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -76,14 +77,16 @@ Public Class frmAutoSort
             ' after the run. Only successfully sorted jobs get selected.
             lv_jobs.SelectedItems.Clear()
 
+            Dim sortedItems As New List(Of ListViewItem)
             For Each item In lv_jobs.Items
                 iJobCount += 1
-                If DoSortJob(item.tag.ToString, gsexefound) Then item.selected = True
+                If DoSortJob(item.tag.ToString, gsexefound) Then sortedItems.Add(item)
                 Dim g As Graphics = pic_Progress.CreateGraphics
                 ' Example: with 4 jobs and a bar 200 px wide, the second job fills 2 * 50 = 100
                 ' px.
                 Dim pwidth As Integer = iJobCount * (pic_Progress.Width / iJobs)
                 g.FillRectangle(Brushes.Blue, 0, 0, pwidth, pic_Progress.Height)
+                g.Dispose()
                 ' DoEvents lets a second click on the start/stop button set SortAborted. The flag
                 ' is checked once after each finished job.
                 Application.DoEvents()
@@ -91,6 +94,10 @@ Public Class frmAutoSort
             Next
 
             ' Sortierte Einträge entfernen
+            lv_jobs.SelectedItems.Clear()
+            For Each sortedItem As ListViewItem In sortedItems
+                sortedItem.Selected = True
+            Next
             RemoveSelectedFromList()
 
             Me.Cursor = Cursors.Arrow
@@ -107,6 +114,22 @@ Public Class frmAutoSort
             SortInProgress = False
             SortAborted = False
 
+            If CloseAfterSort Then
+                CloseAfterSort = False
+                Me.Close()
+            End If
+
+        End If
+
+    End Sub
+
+    Private Sub frmAutoSort_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+
+        ' While a run is active, closing is postponed until the current job has finished.
+        If SortInProgress Then
+            SortAborted = True
+            CloseAfterSort = True
+            e.Cancel = True
         End If
 
     End Sub
@@ -155,7 +178,9 @@ Public Class frmAutoSort
 
     Private Sub lv_jobs_Resize(sender As Object, e As EventArgs) Handles lv_jobs.Resize
 
+        Dim oldBg As Image = lv_jobs.BackgroundImage
         lv_jobs.BackgroundImage = Nothing
+        If oldBg IsNot Nothing Then oldBg.Dispose()
         ' The refresh is deferred to the 250 ms timer, whose tick stops the timer again.
         tmrListViewResize.Start()
 
@@ -492,9 +517,12 @@ Public Class frmAutoSort
         p.StartInfo.UseShellExecute = False
         p.StartInfo.CreateNoWindow = True
         p.Start()
+        p.BeginOutputReadLine()
+        p.BeginErrorReadLine()
         ' The output folder is scanned only after Ghostscript has exited, so every page it wrote
         ' is present.
         p.WaitForExit()
+        p.Dispose()
 
         ' Collection stops at the first missing page number, so only pages numbered without a gap
         ' from 0001 are returned, at most 10000.
@@ -648,6 +676,7 @@ Public Class frmAutoSort
             ' division is never reached.
             Dim pwidth As Integer = (f + 1) * (pic_Progress.Width / (files.Length))
             g.FillRectangle(Brushes.Blue, 0, 0, pwidth, pic_Progress.Height)
+            g.Dispose()
             Application.DoEvents()
 
         Next
@@ -695,7 +724,9 @@ Public Class frmAutoSort
 
     Private Sub lv_jobsContentRefresh()
 
+        Dim oldBg As Image = lv_jobs.BackgroundImage
         lv_jobs.BackgroundImage = Nothing
+        If oldBg IsNot Nothing Then oldBg.Dispose()
 
         If lv_jobs.Items.Count = 0 Then
 
@@ -728,6 +759,8 @@ Public Class frmAutoSort
             offsetw += offset / 2
             offseth += offset / 2
             g.DrawImage(dp, offsetw, offseth)
+            g.Dispose()
+            dp.Dispose()
 
             lv_jobs.BackgroundImage = bgImage
 
