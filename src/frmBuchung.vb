@@ -306,11 +306,15 @@ Public Class frmBuchung
         ' Index is negative when there is no item to draw.
         If e.Index < 0 Then Return
         If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.HotTrack), e.Bounds)
-            e.Graphics.DrawString(combo.Items(e.Index).ToString(), e.Font, New SolidBrush(Color.White), New Point(e.Bounds.X, e.Bounds.Y))
+            Using bgBrush As New SolidBrush(SystemColors.HotTrack), fgBrush As New SolidBrush(Color.White)
+                e.Graphics.FillRectangle(bgBrush, e.Bounds)
+                e.Graphics.DrawString(combo.Items(e.Index).ToString(), e.Font, fgBrush, New Point(e.Bounds.X, e.Bounds.Y))
+            End Using
         Else
-            e.Graphics.FillRectangle(New SolidBrush(combo.BackColor), e.Bounds)
-            e.Graphics.DrawString(combo.Items(e.Index).ToString(), e.Font, New SolidBrush(combo.ForeColor), New Point(e.Bounds.X, e.Bounds.Y))
+            Using bgBrush As New SolidBrush(combo.BackColor), fgBrush As New SolidBrush(combo.ForeColor)
+                e.Graphics.FillRectangle(bgBrush, e.Bounds)
+                e.Graphics.DrawString(combo.Items(e.Index).ToString(), e.Font, fgBrush, New Point(e.Bounds.X, e.Bounds.Y))
+            End Using
         End If
         e.DrawFocusRectangle()
     End Sub
@@ -1013,7 +1017,7 @@ Public Class frmBuchung
                     FillgrdBuchung()
                     FillLTCombo()
                     ' The hover picture belonged to the row that is now gone.
-                    If Not IsNothing(Me.Controls("ltpic")) Then Me.Controls("ltpic").Dispose()
+                    If Not IsNothing(Me.Controls("ltpic")) Then DirectCast(Me.Controls("ltpic"), PictureBox).Image.Dispose() : Me.Controls("ltpic").Dispose()
                 End If
             End If
         End If
@@ -1041,6 +1045,7 @@ Public Class frmBuchung
 
     Private Sub grdBuchung_CellMouseLeave(sender As Object, e As DataGridViewCellEventArgs) Handles grdBuchung.CellMouseLeave
         If IsNothing(Me.Controls("ltpic")) Then Exit Sub
+        DirectCast(Me.Controls("ltpic"), PictureBox).Image.Dispose()
         Me.Controls("ltpic").Dispose()
     End Sub
 
@@ -1156,6 +1161,7 @@ Public Class frmBuchung
         HandleControlColor()
         ActivateDoubleCheckFields()
         MarkFieldsAsMandatory()
+        FillTPs()
         FillgrdBuchung()
     End Sub
 #End Region
