@@ -202,7 +202,7 @@ Public Class frmDocBrowser
     End Sub
 
     Private Sub btnadddoc_Click(sender As Object, e As EventArgs) Handles btnadddoc.Click
-        Dim dlg As New OpenFileDialog
+        Using dlg As New OpenFileDialog
         dlg.FileName = ""
         dlg.Filter = "Alles (*.*)|*.*"
         dlg.Multiselect = True
@@ -216,18 +216,19 @@ Public Class frmDocBrowser
             Dim nfile As String = DocPath & "\" & IO.Path.GetFileName(exfile)
             Try
                 If cbkillonadd.Checked Then
-                    ' Move throws if a file with that name already exists; the catch ignores it,
-                    ' so the source file stays where it was.
+                    ' Move throws if a file with that name already exists; the catch reports it,
+                    ' and the source file stays where it was.
                     IO.File.Move(exfile, nfile)
                 Else
                     ' Copy overwrites a file of the same name in the folder.
                     IO.File.Copy(exfile, nfile, True)
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         Next
+        End Using
 
         ' Reload the listing so the imported files appear.
         If lst_docs.Visible Then FillDocList() Else WebBrowser1.Refresh()
