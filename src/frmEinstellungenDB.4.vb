@@ -351,7 +351,7 @@ Partial Public Class frmEinstellungenDB
         Then Return False
 
 
-        If cb_savedocuments.Checked Then
+        If cb_makearchive.Checked AndAlso cb_savedocuments.Checked Then
             Database.KillDocumentsOfType(Database.GetDocumentPath & "\transaction", "bewegungen_kopf", "key")
         End If
 
