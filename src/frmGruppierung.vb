@@ -29,11 +29,13 @@ Public Class frmGruppierung
     Private Sub BindData()
 
         lsbGroupOut.DataSource = Nothing
+        lsbGroupOut.Sorted = False
         OutSource.DataSource = _Parent.OutElements
         lsbGroupOut.DisplayMember = "Name"
         lsbGroupOut.DataSource = OutSource
 
         lsbGroupIn.DataSource = Nothing
+        lsbGroupIn.Sorted = False
         InSource.DataSource = _Parent.InElements
         lsbGroupIn.DisplayMember = "Name"
         lsbGroupIn.DataSource = InSource
