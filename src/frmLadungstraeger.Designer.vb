@@ -208,7 +208,7 @@ Partial Class frmLadungstraeger
         '
         'lbl_ltimage
         '
-        Me.lbl_ltimage.Location = New System.Drawing.Point(11, 163)
+        Me.lbl_ltimage.Location = New System.Drawing.Point(11, 216)
         Me.lbl_ltimage.Name = "lbl_ltimage"
         Me.lbl_ltimage.Size = New System.Drawing.Size(184, 13)
         Me.lbl_ltimage.TabIndex = 17
