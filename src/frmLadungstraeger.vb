@@ -77,7 +77,11 @@ Public Class frmLadungstraeger
 
         ' Deleting only sets killed and saves through Update.
         LT.killed = True
-        LT.Update()
+        If LT.Update() = False Then
+            LT.killed = False
+            MessageBox.Show(ml.getML("message006"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
 
         Me.Close()
     End Sub
@@ -110,6 +114,7 @@ Public Class frmLadungstraeger
         Dim stream As New MemoryStream
         newimage.Save(stream, Imaging.ImageFormat.Jpeg)
         LT.image = Convert.ToBase64String(stream.GetBuffer())
+        newimage.Dispose()
 
         Dim MYconvert As New ImageConverter
         pb_ltimage.Image = MYconvert.ConvertFrom(Convert.FromBase64String(LT.image))
