@@ -15,6 +15,9 @@ Partial Public Class frmMain
     Private ReadOnly _webbestZaehlerUhr As New Stopwatch()
     Private _webbestZaehlerAbstand As TimeSpan = TimeSpan.Zero
 
+    Private _transactOverlay As Image = Nothing
+    Private _transactOverlayKey As Keys = Keys.None
+
     Private Shared ReadOnly WebbestZaehlerAbstandTakt As TimeSpan = TimeSpan.FromSeconds(60)
     Private Shared ReadOnly WebbestZaehlerAbstandFehler As TimeSpan = TimeSpan.FromMinutes(10)
 
@@ -257,18 +260,26 @@ Partial Public Class frmMain
         Return True
     End Function
 
+    Private Sub SetTransactOverlay(ByVal key As Keys, ByVal overlay As Image)
+        Dim previous As Image = _transactOverlay
+        btntransact.Image = overlay
+        _transactOverlay = overlay
+        _transactOverlayKey = key
+        If previous IsNot Nothing AndAlso previous IsNot overlay Then previous.Dispose()
+    End Sub
+
     Private Sub frmMain_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.CapsLock Or e.KeyCode = Keys.NumLock Then RefreshStatusBar()
-        If e.KeyCode = Keys.ShiftKey Then
+        If e.KeyCode = Keys.ShiftKey AndAlso _transactOverlayKey <> Keys.ShiftKey Then
             ' The hover handler is detached so moving the mouse over the button does not replace
             ' the Shift or Ctrl overlay. KeyUp attaches it again.
             RemoveHandler btntransact.MouseEnter, AddressOf btntransact_MouseEnter
             ' The base image is 85 percent of the button height: a 40 px button gives 34 px.
-            btntransact.Image = GenerateOverlayImage(New Bitmap(My.Resources.transaction_button_1, btntransact.Height / 100 * 85, btntransact.Height / 100 * 85), My.Resources.chain__plus, 100, 100)
+            SetTransactOverlay(Keys.ShiftKey, GenerateOverlayImage(New Bitmap(My.Resources.transaction_button_1, btntransact.Height / 100 * 85, btntransact.Height / 100 * 85), My.Resources.chain__plus, 100, 100))
         End If
-        If e.KeyCode = Keys.ControlKey Then
+        If e.KeyCode = Keys.ControlKey AndAlso _transactOverlayKey <> Keys.ControlKey Then
             RemoveHandler btntransact.MouseEnter, AddressOf btntransact_MouseEnter
-            btntransact.Image = GenerateOverlayImage(New Bitmap(My.Resources.transaction_button_1, btntransact.Height / 100 * 85, btntransact.Height / 100 * 85), My.Resources.chain_unchain, 100, 100)
+            SetTransactOverlay(Keys.ControlKey, GenerateOverlayImage(New Bitmap(My.Resources.transaction_button_1, btntransact.Height / 100 * 85, btntransact.Height / 100 * 85), My.Resources.chain_unchain, 100, 100))
         End If
 
     End Sub
@@ -277,6 +288,9 @@ Partial Public Class frmMain
         If e.KeyCode = Keys.ShiftKey Or e.KeyCode = Keys.ControlKey Then
             AddHandler btntransact.MouseEnter, AddressOf btntransact_MouseEnter
             RefreshTransactButton()
+            If _transactOverlay IsNot Nothing AndAlso btntransact.Image IsNot _transactOverlay Then _transactOverlay.Dispose()
+            _transactOverlay = Nothing
+            _transactOverlayKey = Keys.None
         End If
     End Sub
 
