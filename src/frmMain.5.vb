@@ -262,17 +262,17 @@ Partial Public Class frmMain
         If IsNothing(Me.Controls("grdToolTip")) = False Then
             ' Keeps the label above the grids it overlaps.
             Me.Controls("grdToolTip").BringToFront()
-            ' Cursor.Position is in screen coordinates; subtracting the form location gives a
+            ' Cursor.Position is in screen coordinates; converting it to client coordinates gives a
             ' position relative to the form, 10 px above the pointer.
-            Dim top As Integer = System.Windows.Forms.Cursor.Position.Y - Me.Location.Y - 10
+            Dim top As Integer = Me.PointToClient(System.Windows.Forms.Cursor.Position).Y - 10
             ' Keeps the label at least 20 px above the status strip.
-            If top + Me.Controls("grdToolTip").Height > Me.Height - ss_palkto.Height - 20 Then
-                top = Me.Height - ss_palkto.Height - 20 - Me.Controls("grdToolTip").Height
+            If top + Me.Controls("grdToolTip").Height > Me.ClientSize.Height - ss_palkto.Height - 20 Then
+                top = Me.ClientSize.Height - ss_palkto.Height - 20 - Me.Controls("grdToolTip").Height
             End If
-            Dim left As Integer = System.Windows.Forms.Cursor.Position.X - Me.Location.X + 10
+            Dim left As Integer = Me.PointToClient(System.Windows.Forms.Cursor.Position).X + 10
             ' Keeps the right edge 20 px inside the form.
-            If left + Me.Controls("grdToolTip").Width > Me.Width - 20 Then
-                left = Me.Width - 20 - Me.Controls("grdToolTip").Width
+            If left + Me.Controls("grdToolTip").Width > Me.ClientSize.Width - 20 Then
+                left = Me.ClientSize.Width - 20 - Me.Controls("grdToolTip").Width
             End If
             Me.Controls("grdToolTip").Top = top
             Me.Controls("grdToolTip").Left = left
