@@ -42,6 +42,7 @@ Public Class frmProgressbar
 
         ' MaxValue must not be zero. Value 25 of 100 on a 280 pixel wide box fills 70 pixels.
         gr.FillRectangle(Brushes.Blue, 0, 0, Value * (pic_Progress.Width / MaxValue), pic_Progress.Height)
+        gr.Dispose()
 
         ' übergebe Windows die Steuerung, damit sie ihre eigenen internen Angelegenheiten (z.B. interne Meldung "Ich male mich neu") erledigen können. 
         Application.DoEvents()
