@@ -101,7 +101,11 @@ Public Class frmTauschpartner
         Dim answer As DialogResult = MessageBox.Show(Init.ml.getML("message014"), My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If answer = DialogResult.No Then Exit Sub
         TP.killed = True
-        TP.Update()
+        If TP.Update() = False Then
+            TP.killed = False
+            MessageBox.Show(Init.ml.getML("message007"), My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
         If TP.key = Database.standardmainkey Then
             Database.standardmainkey = 0
         End If
