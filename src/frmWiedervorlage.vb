@@ -145,7 +145,7 @@ Public Class frmWiedervorlage
     End Sub
 
     Private Sub grdWiedervorlage_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles grdWiedervorlage.CellFormatting
-        If e.Value Is Nothing Then Exit Sub
+        If e.Value Is Nothing OrElse IsDBNull(e.Value) Then Exit Sub
 
         If grdWiedervorlage.Columns(e.ColumnIndex).Name = "zeit" Then
             ' zeit is shown as a full date and time, while the reminder date below is shown as a
