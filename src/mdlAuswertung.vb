@@ -21,7 +21,7 @@ Module mdlAuswertung
         If ReportFile = "" Then Exit Sub
 
         'Report laden
-        Dim report As New FastReport.Report
+        Using report As New FastReport.Report
         If ReportFile <> "" And ReportFile <> "<<NEW>>" Then
             If IO.File.Exists(ReportFile) Then
                 report.Load(ReportFile)
@@ -165,7 +165,7 @@ Module mdlAuswertung
         With dstp.Tables("tauschpartner")
             ReDim tp_mails(.Rows.Count - 1)
             For rk As Integer = 0 To .Rows.Count - 1
-                tp_mails(rk) = .Rows(rk).Item("email").Trim()
+                tp_mails(rk) = .Rows(rk).Item("email").ToString().Trim()
             Next
         End With
         dstp.Dispose()
@@ -220,7 +220,7 @@ Module mdlAuswertung
 
         ds = Nothing
 
-        report.Dispose()
+        End Using
     End Sub
     Public Function IsAuswertungGegenAlleTP(tp_keys As String) As Boolean
         'Hier wird ermittlet ob eine unspezifische Auswertung gemacht wird.
