@@ -119,7 +119,7 @@ Module mdlSQL
             Dim summinvalue As String
             summinvalue = ""
             If IsAuswertungGegenEinenTP(mainkeys) Then summinvalue = ", minvalue "
-            SQLstring = "SELECT lt_kurzbez, lt_refno, lt_key, Eingang, Ausgang, Saldo, vEingang, vAusgang, vSaldo, lt_price, lt_price_saldo, ((sumvalue+eingang)-ausgang) * lt_price as lt_price_bestand,((sumvalue+Eingang)-Ausgang) AS Bestand " & summinvalue & "FROM (SELECT * FROM (" & SQLstring & ") AS mainsum LEFT JOIN (SELECT lt_key AS ltk, sum(value) AS sumvalue " & summinvalue & "FROM bestand WHERE tp_key In (" & mainkeys & ") GROUP BY lt_key" & summinvalue & ") AS bestand On bestand.ltk = mainsum.lt_key) AS final"
+            SQLstring = "SELECT lt_kurzbez, lt_refno, lt_key, Eingang, Ausgang, Saldo, vEingang, vAusgang, vSaldo, lt_price, lt_price_saldo, ((COALESCE(sumvalue,0)+eingang)-ausgang) * lt_price as lt_price_bestand,((COALESCE(sumvalue,0)+Eingang)-Ausgang) AS Bestand " & summinvalue & "FROM (SELECT * FROM (" & SQLstring & ") AS mainsum LEFT JOIN (SELECT lt_key AS ltk, sum(value) AS sumvalue " & summinvalue & "FROM bestand WHERE tp_key In (" & mainkeys & ") GROUP BY lt_key" & summinvalue & ") AS bestand On bestand.ltk = mainsum.lt_key) AS final"
         End If
 
         Return SQLstring
