@@ -114,9 +114,11 @@ Public Class clsDBSQLite : Implements IDBSpecial
     Public Function GetDataset(ByVal stm As String, Optional SubpressPostgreNestedLoops As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As Data.DataSet Implements IDBSpecial.GetDataset
         Dim ds As New DataSet
         If stm = "" Then Return ds
+        Dim bOpened As Boolean = False
         Try
             ds = New DataSet
             DBConnection.Open()
+            bOpened = True
 
             Using da As New SQLiteDataAdapter(stm, constring)
                 AddParameters(da.SelectCommand, Params)
@@ -126,27 +128,31 @@ Public Class clsDBSQLite : Implements IDBSpecial
             Return ds
         Catch
             HandleDBError(System.Reflection.MethodBase.GetCurrentMethod().Name, Err.Number, Err.Description, stm, sDBName, "SQLite")
+            If bOpened Then DBConnection.Close()
             Return Nothing
         End Try
     End Function
 
     Public Sub FillDatasetWithDataAdapter(ByVal stm As String, ByRef ds As Data.DataSet, ByVal tablename As String, Optional SubpressPostgreNestedLoops As Boolean = False) Implements IDBSpecial.FillDatasetWithDataAdapter
         DBConnection.Open()
-
-        Dim daMenge As New SQLiteDataAdapter(stm, constring)
-        daMenge.Fill(ds, tablename)
-        daMenge = Nothing
-        DBConnection.Close()
+        Try
+            Dim daMenge As New SQLiteDataAdapter(stm, constring)
+            daMenge.Fill(ds, tablename)
+            daMenge = Nothing
+        Finally
+            DBConnection.Close()
+        End Try
     End Sub
 
     Public Function ExecuteNonQuery(ByVal stm As String, Optional ByRef Last_insert_key As Integer = -1, Optional stayopen As Boolean = False, Optional isopen As Boolean = False, Optional Params As Dictionary(Of String, Object) = Nothing) As Boolean Implements IDBSpecial.ExecuteNonQuery
         If _IsDBReadOnly Then Return False
+        Dim bOpened As Boolean = False
+        Dim cm As Object = Nothing
         Try
-            Dim cm As Object
             Dim returnvalue As Long
 
             With DBConnection
-                If Not isopen Then .Open()
+                If Not isopen Then .Open() : bOpened = True
                 cm = New SQLiteCommand(stm, DBConnection)
                 AddParameters(cm, Params)
                 returnvalue = cm.ExecuteNonQuery()
@@ -166,6 +172,8 @@ Public Class clsDBSQLite : Implements IDBSpecial
             Return False
         Catch
             HandleDBError(System.Reflection.MethodBase.GetCurrentMethod().Name, Err.Number, Err.Description, stm, sDBName, "SQLite")
+            If cm IsNot Nothing Then cm.Dispose()
+            If bOpened And Not stayopen Then DBConnection.Close()
             Return False
         End Try
     End Function
