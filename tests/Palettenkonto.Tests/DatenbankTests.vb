@@ -136,6 +136,37 @@ Public Class DatenbankTests
         DropPostgreSQL(name)
     End Sub
 
+    ''' <summary>
+    ''' A failed query or statement is reported and closes the connection again, so the next one runs.
+    ''' </summary>
+    Private Shared Sub FailuresLeaveTheDatabaseUsable()
+        Dim messages As Integer = 0
+        Using New DialogAnswerer(Function(f)
+                                     messages += 1
+                                     f.Close()
+                                     Return True
+                                 End Function)
+            Assert.Null(Database.DBSpecial.GetDataset("SELECT nofield FROM tauschpartner", False))
+            Assert.False(Database.DBSpecial.ExecuteNonQuery("INSERT INTO tauschpartner (nofield) VALUES (1)"))
+            Assert.ThrowsAny(Of Exception)(Sub() Database.DBSpecial.FillDatasetWithDataAdapter("SELECT nofield FROM tauschpartner", New DataSet, "t"))
+            AddPartner("A")
+            Assert.Equal(1, PartnerCount())
+        End Using
+        Assert.Equal(2, messages)
+    End Sub
+
+    <Fact>
+    Public Sub FailedStatements_LeaveTheConnectionClosed()
+        ConnectNewSQLite()
+        FailuresLeaveTheDatabaseUsable()
+        Dim name As String = ConnectNewPostgreSQL()
+        Try
+            FailuresLeaveTheDatabaseUsable()
+        Finally
+            DropPostgreSQL(name)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ImportV2_WithoutOleDb_Fails()
         ConnectNewSQLite()
