@@ -172,14 +172,20 @@ Public Class BuchungTests
         Dim a As Integer = NewPartner("A"), b As Integer = NewPartner("B")
         Dim lt As New clsLadungstraeger With {.kurzbez = "EUR", .bez1 = "Europalette"}
         lt.Update()
+        Dim git As New clsLadungstraeger With {.kurzbez = "GIT", .bez1 = "Gitterbox"}
+        git.Update()
         Dim first As New clsBuchung(a, b, Now, False)
         first.AddBewegung(0, lt.key, 10, 1, 4, 1, "")
+        first.AddBewegung(0, git.key, 3, 1, 0, 1, "")
         Assert.True(Book(first))
         Database.mainkey = New List(Of Integer) From {a}
         main.RefreshAll(b, lt.key)
         ' The stock is kept against all partners.
         main.grdTauschpartner.SelectAll()
+        main.grdLadungstraeger.SelectAll()
         Pump()
+        ' A carrier without opening stock has its balance as stock.
+        Assert.Equal(3, CInt(main.grdKontoSumme.Rows(1).Cells("Bestand").Value))
 
         ' The stock typed in is the balance; the opening stock is worked back from it.
         TypeSum(main, "Bestand", "50")
