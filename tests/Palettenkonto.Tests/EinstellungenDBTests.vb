@@ -176,6 +176,36 @@ Public Class EinstellungenDBTests
     End Sub
 
     ''' <summary>
+    ''' Documents of erased bookings go only when they were copied into an archive: a ticked
+    ''' documents box stays ticked, though disabled, when the archive is unticked again.
+    ''' </summary>
+    <Fact>
+    Public Sub Erase_WithoutArchive_KeepsTheDocuments()
+        Dim file As String = ConnectNewSQLite()
+        Dim a As Integer = NewPartner("A"), b As Integer = NewPartner("B")
+        Dim lt As New clsLadungstraeger With {.kurzbez = "EUR", .bez1 = "Europalette"}
+        Assert.True(lt.Update())
+        Dim old As New clsBuchung(a, b, New Date(2020, 1, 10), False)
+        old.AddBewegung(0, lt.key, 10, 1, 3, 1, "")
+        Assert.True(old.UpdateComplete())
+        Dim docs As String = Path.Combine(Path.GetDirectoryName(file), "docs" & a)
+        Database.SystemSet("DocPath", docs)
+        Dim beleg As String = Path.Combine(docs, "transaction", old.kopf_key.ToString, "beleg.txt")
+        Directory.CreateDirectory(Path.GetDirectoryName(beleg))
+        IO.File.WriteAllText(beleg, "x")
+
+        WithDialog(Sub(f)
+                       f.cb_makearchive.Checked = True
+                       f.cb_savedocuments.Checked = True
+                       f.cb_makearchive.Checked = False
+                       f.dtparchdate.Value = New Date(2020, 12, 31)
+                       Assert.True(f.EraseTransactions())
+                   End Sub)
+        Assert.Equal(0, CInt(Database.DBSpecial.GetDataset("SELECT COUNT(*) FROM bewegungen_kopf WHERE key = " & old.kopf_key, False).Tables("table").Rows(0)(0)))
+        Assert.True(IO.File.Exists(beleg))
+    End Sub
+
+    ''' <summary>
     ''' Mono validates every field on closing: an untouched dialog closes without the question
     ''' about lost changes, and OK saves no address or port nobody typed.
     ''' </summary>
