@@ -1051,12 +1051,12 @@ Public Class frmBuchung
 
     Private Sub grdBuchung_CellMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs) Handles grdBuchung.CellMouseMove
         If IsNothing(Me.Controls("ltpic")) Then Exit Sub
-        Dim y As Integer = Cursor.Position.Y - Location.Y - 10
-        ' Keeps the picture 50 px above the form's bottom edge. Example: form height 800 and
-        ' picture height 300 with y = 600 gives y = 450.
-        If y + Me.Controls("ltpic").Height > Me.Height - 50 Then y = Me.Height - 50 - Me.Controls("ltpic").Height
+        Dim y As Integer = PointToClient(Cursor.Position).Y - 10
+        ' Keeps the picture 50 px above the bottom edge of the form's client area. Example: client
+        ' height 800 and picture height 300 with y = 600 gives y = 450.
+        If y + Me.Controls("ltpic").Height > ClientSize.Height - 50 Then y = ClientSize.Height - 50 - Me.Controls("ltpic").Height
         Me.Controls("ltpic").Top = y
-        Me.Controls("ltpic").Left = Cursor.Position.X - Location.X + 10
+        Me.Controls("ltpic").Left = PointToClient(Cursor.Position).X + 10
         Me.Controls("ltpic").Visible = True
         Me.Controls("ltpic").BringToFront()
     End Sub
