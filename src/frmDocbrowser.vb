@@ -203,31 +203,31 @@ Public Class frmDocBrowser
 
     Private Sub btnadddoc_Click(sender As Object, e As EventArgs) Handles btnadddoc.Click
         Using dlg As New OpenFileDialog
-        dlg.FileName = ""
-        dlg.Filter = "Alles (*.*)|*.*"
-        dlg.Multiselect = True
-        dlg.ShowDialog()
+            dlg.FileName = ""
+            dlg.Filter = "Alles (*.*)|*.*"
+            dlg.Multiselect = True
+            dlg.ShowDialog()
 
-        If dlg.FileNames.Length = 0 Then
-            Return
-        End If
+            If dlg.FileNames.Length = 0 Then
+                Return
+            End If
 
-        For Each exfile As String In dlg.FileNames
-            Dim nfile As String = DocPath & "\" & IO.Path.GetFileName(exfile)
-            Try
-                If cbkillonadd.Checked Then
-                    ' Move throws if a file with that name already exists; the catch reports it,
-                    ' and the source file stays where it was.
-                    IO.File.Move(exfile, nfile)
-                Else
-                    ' Copy overwrites a file of the same name in the folder.
-                    IO.File.Copy(exfile, nfile, True)
-                End If
-            Catch ex As Exception
-                MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            End Try
+            For Each exfile As String In dlg.FileNames
+                Dim nfile As String = DocPath & "\" & IO.Path.GetFileName(exfile)
+                Try
+                    If cbkillonadd.Checked Then
+                        ' Move throws if a file with that name already exists; the catch reports it,
+                        ' and the source file stays where it was.
+                        IO.File.Move(exfile, nfile)
+                    Else
+                        ' Copy overwrites a file of the same name in the folder.
+                        IO.File.Copy(exfile, nfile, True)
+                    End If
+                Catch ex As Exception
+                    MessageBox.Show(ex.Message, My.Application.Info.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                End Try
 
-        Next
+            Next
         End Using
 
         ' Reload the listing so the imported files appear.
