@@ -68,33 +68,33 @@ Public Class clsHash
 		Dim myret As String = ""
 
 		Try
-		Select Case Hash
-			Case HASH.MD5
-				Dim objMD5 As New Security.Cryptography.MD5CryptoServiceProvider
-				objMD5.ComputeHash(fs)
-				' Hash holds the result of the last ComputeHash call on this object.
-				arr2 = objMD5.Hash
-			Case HASH.SHA1
-				Dim objSHA As New Security.Cryptography.SHA1Managed
-				objSHA.ComputeHash(fs)
-				arr2 = objSHA.Hash
-			Case HASH.SHA256
-				Dim objSHA As New Security.Cryptography.SHA256Managed
-				objSHA.ComputeHash(fs)
-				arr2 = objSHA.Hash
-			Case HASH.SHA384
-				Dim objSHA As New Security.Cryptography.SHA384Managed
-				objSHA.ComputeHash(fs)
-				arr2 = objSHA.Hash
-            Case HASH.SHA512
-                Dim objSHA As New Security.Cryptography.SHA512Managed
-                objSHA.ComputeHash(fs)
-                arr2 = objSHA.Hash
-            Case Else
+			Select Case Hash
+				Case HASH.MD5
+					Dim objMD5 As New Security.Cryptography.MD5CryptoServiceProvider
+					objMD5.ComputeHash(fs)
+					' Hash holds the result of the last ComputeHash call on this object.
+					arr2 = objMD5.Hash
+				Case HASH.SHA1
+					Dim objSHA As New Security.Cryptography.SHA1Managed
+					objSHA.ComputeHash(fs)
+					arr2 = objSHA.Hash
+				Case HASH.SHA256
+					Dim objSHA As New Security.Cryptography.SHA256Managed
+					objSHA.ComputeHash(fs)
+					arr2 = objSHA.Hash
+				Case HASH.SHA384
+					Dim objSHA As New Security.Cryptography.SHA384Managed
+					objSHA.ComputeHash(fs)
+					arr2 = objSHA.Hash
+                Case HASH.SHA512
+                    Dim objSHA As New Security.Cryptography.SHA512Managed
+                    objSHA.ComputeHash(fs)
+                    arr2 = objSHA.Hash
+                Case Else
 
-		End Select
+			End Select
 		Finally
-		fs.Close()
+			fs.Close()
 		End Try
 		For n As Integer = 0 To arr2.Length - 1
 			Ueberg = Hex(arr2(n))
