@@ -61,85 +61,94 @@ Module mdlMobile
                 'open working-db-transaction
                 Database.Transaction(True, False)
 
-                For Each Buchung As clsBuchungMobile In BuchungenMobile
+                Try
+                    For Each Buchung As clsBuchungMobile In BuchungenMobile
 
-                    CurrentProcessCounter += 1
+                        CurrentProcessCounter += 1
 
-                    'update prgressbar
-                    If frmProgressbar.FillProgress(CurrentProcessCounter, BuchungenMobile.Count, ml.getML("mobileimportprogress"), frmMain, True) = False Then
-                        'user interrupted import
-                        info = ImportedTransactions & " User interrupted import-process" & vbNewLine
-                        WriteToMobileLog(info, True)
-                        ' After a cancel the cleanup and the closing of the transaction below
-                        ' still run, and erg keeps its current value.
-                        Exit For
-                    End If
+                        'update prgressbar
+                        If frmProgressbar.FillProgress(CurrentProcessCounter, BuchungenMobile.Count, ml.getML("mobileimportprogress"), frmMain, True) = False Then
+                            'user interrupted import
+                            info = ImportedTransactions & " User interrupted import-process" & vbNewLine
+                            WriteToMobileLog(info, True)
+                            ' After a cancel the cleanup and the closing of the transaction below
+                            ' still run, and erg keeps its current value.
+                            Exit For
+                        End If
 
-                    'IF there are any buchung in single buchung 
-                    If Buchung.IsThereAnyBewegung() = True Then
-                        'Buchungscontainer contains data
-                        'Parameter for import of stuff
-                        Dim CurrentBuchungImportState As Boolean = True
+                        'IF there are any buchung in single buchung 
+                        If Buchung.IsThereAnyBewegung() = True Then
+                            'Buchungscontainer contains data
+                            'Parameter for import of stuff
+                            Dim CurrentBuchungImportState As Boolean = True
 
-                        'import data to central/workingdb table
-                        If Buchung.UpdateKopf(True) = True Then
-                            'update of kopf succesfull
+                            'import data to central/workingdb table
+                            If Buchung.UpdateKopf(True) = True Then
+                                'update of kopf succesfull
 
-                            'update der bewegungen
-                            If Buchung.UpdateBewegungen(True) = True Then
-                                'import of photos 
-                                If DocPath <> "" Then ImportPhotos(DocPath, Buchung)
+                                'update der bewegungen
+                                If Buchung.UpdateBewegungen(True) = True Then
+                                    'import of photos 
+                                    If DocPath <> "" Then ImportPhotos(DocPath, Buchung)
 
+                                Else
+                                    'bewegung not jet updated
+                                    CurrentBuchungImportState = False
+                                End If
                             Else
-                                'bewegung not jet updated
+                                'kopf not updated
                                 CurrentBuchungImportState = False
                             End If
-                        Else
-                            'kopf not updated
-                            CurrentBuchungImportState = False
-                        End If
 
-                        ' A failed booking stops the loop before KillBuchungMobile, so its mobile
-                        ' rows are kept. Bookings handled earlier in this run have already been
-                        ' removed inside the same transaction.
-                        If CurrentBuchungImportState = False Then
-                            'error during import -> write to log and exit all
-                            info = "Error during import (ImportMobileBuchungen): " _
-                                    & "Mobile-Buchung:" & Buchung.mobile_key _
-                                    & " Mobile-Session:" & Buchung.mobile_session_id _
-                                    & " Mobile-User:" & Buchung.create_user & vbNewLine
-                            WriteToMobileLog(info, True)
+                            ' A failed booking stops the loop before KillBuchungMobile, so its mobile
+                            ' rows are kept. Bookings handled earlier in this run have already been
+                            ' removed inside the same transaction.
+                            If CurrentBuchungImportState = False Then
+                                'error during import -> write to log and exit all
+                                info = "Error during import (ImportMobileBuchungen): " _
+                                        & "Mobile-Buchung:" & Buchung.mobile_key _
+                                        & " Mobile-Session:" & Buchung.mobile_session_id _
+                                        & " Mobile-User:" & Buchung.create_user & vbNewLine
+                                WriteToMobileLog(info, True)
+                                erg = False
+
+                                Exit For
+
+                            Else
+                                'Successfuly imported buchung
+                                info = "Imported from Session:" & Buchung.mobile_session_id _
+                                & ", mobil_key:" & Buchung.mobile_key _
+                                & ", Bew:" & Buchung.bewegungen.Count _
+                                & ", Signiert:" & IIf(Buchung.Signatur.IsSigniert = True, "True", "False")
+                                WriteToMobileLog(info, True)
+
+                                ImportedTransactions += 1
+                            End If
+                        Else
+                            ' A booking without any Bewegung makes the result False, but the loop
+                            ' continues and its mobile rows are still removed below.
                             erg = False
-
-                            Exit For
-
-                        Else
-                            'Successfuly imported buchung
-                            info = "Imported from Session:" & Buchung.mobile_session_id _
-                            & ", mobil_key:" & Buchung.mobile_key _
-                            & ", Bew:" & Buchung.bewegungen.Count _
-                            & ", Signiert:" & IIf(Buchung.Signatur.IsSigniert = True, "True", "False")
-                            WriteToMobileLog(info, True)
-
-                            ImportedTransactions += 1
                         End If
-                    Else
-                        ' A booking without any Bewegung makes the result False, but the loop
-                        ' continues and its mobile rows are still removed below.
-                        erg = False
-                    End If
 
-                    'leeren der Mobilen tabellen
-                    Buchung.KillBuchungMobile(True)
+                        'leeren der Mobilen tabellen
+                        Buchung.KillBuchungMobile(True)
 
-                Next
+                    Next
 
-                ' Runs inside the same transaction, also after a cancel or an error.
-                Database.CleanVerwaisteKoepfe(True)
-                Database.CleanVerwaisteBewegungen(True)
+                    ' Runs inside the same transaction, also after a cancel or an error.
+                    Database.CleanVerwaisteKoepfe(True)
+                    Database.CleanVerwaisteBewegungen(True)
 
-                'close working-db-transaction
-                Database.Transaction(False, False)
+                    'close working-db-transaction
+                    Database.Transaction(False, False)
+                Catch ex As Exception
+                    ' Any exception, such as a photo that is no Base64, undoes the whole run, so
+                    ' the mobile rows stay for the next one.
+                    Database.Transaction(False, True)
+                    WriteToMobileLog(PreLogTxt() & "Error during import (ImportMobileBuchungen): " & ex.Message & vbNewLine)
+                    ImportedTransactions = 0
+                    erg = False
+                End Try
 
             Else
                 'No data for import do nothing
@@ -340,8 +349,8 @@ Module mdlMobile
 
     End Function
     ''' <summary>
-    ''' Rows are selected on key and session id together. On a read error the photos read so far are
-    ''' returned, so the caller cannot tell a partial list from a complete one.
+    ''' Rows are selected on key and session id together. A read error is logged and passed on, so
+    ''' GetMobileBuchungen fails and no booking is imported without its photos.
     ''' </summary>
     Private Function GetMobilePhotos(kopf_key As Long, session_id As String) As List(Of String)
         'Gets list of mobil photos
@@ -382,7 +391,7 @@ Module mdlMobile
         Catch ex As Exception
             info = PreLogTxt() & "Error during import (GetMobilePhotos): " & ex.Message & vbNewLine
             WriteToMobileLog(info)
-            Return erg
+            Throw
         End Try
 
         Return erg
@@ -434,9 +443,9 @@ Module mdlMobile
         Catch ex As Exception
             info = PreLogTxt() & "Error during import (GetMobileBewegungen): " & ex.Message & vbNewLine
             WriteToMobileLog(info)
-            ' On an error, such as a key too large for CInt, the Bewegungen read so far are
-            ' returned. The booking can then be imported with fewer lines.
-            Return erg
+            ' An error, such as a key too large for CInt, is passed on, so GetMobileBuchungen
+            ' fails and the booking is not imported with fewer lines.
+            Throw
         End Try
 
         Return erg

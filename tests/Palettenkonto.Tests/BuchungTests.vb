@@ -253,5 +253,19 @@ Public Class BuchungTests
         For Each r As DataRow In koepfe.Rows
             Assert.True(File.Exists(Path.Combine(docs, "transaction", r("key").ToString, "photo_" & r("key").ToString & "_01.jpg")))
         Next
+
+        ' A photo cut off in transfer undoes the whole run; the mobile booking stays for the next one.
+        Dim q As New Dictionary(Of String, Object) From {{"@tp1", a}, {"@tp2", b}, {"@lt", lt.key}, {"@photo", photo.Substring(0, 10)}}
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_bewegungen_kopf (key, session_id, zeit, tp1_key, tp2_key, create_time) VALUES (3, 'S1', '2026-12-02 10:00:00', @tp1, @tp2, '2026-12-02 10:05:00')", -1, False, False, q)
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_bewegungen (bewegungen_kopf_key, session_id, lt_key, tp1_lt, tp2_lt) VALUES (3, 'S1', @lt, 0, 7)", -1, False, False, q)
+        Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_photos (bewegungen_kopf_key, session_id, photo) VALUES (3, 'S1', @photo)", -1, False, False, q)
+        Using New DialogAnswerer(Function(d)
+                                     d.Close()
+                                     Return True
+                                 End Function)
+            main.MnumobileimportToolStripMenuItem.PerformClick()
+        End Using
+        Assert.Equal(1, Database.CountMobileBuchungen)
+        Assert.Equal(2, CountKoepfe())
     End Sub
 End Class
