@@ -90,7 +90,9 @@ Friend Class clsCOLGruppenAlsElemente
 
         Catch ex As Exception
 
-            ' Any exception during the write is reported only as False.
+            ' Any exception during the write rolls back a transaction opened here and is reported
+            ' only as False.
+            If Not Intransaction Then Call Database.Transaction(False, True)
             Return False
 
         End Try

@@ -159,6 +159,7 @@ Friend Class clsGruppeWithGroups
 
             Return True
         Catch ex As Exception
+            Database.Transaction(False, True)
             Return False
         End Try
     End Function
