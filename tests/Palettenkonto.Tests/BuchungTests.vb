@@ -229,22 +229,27 @@ Public Class BuchungTests
             bmp.Save(ms, Imaging.ImageFormat.Jpeg)
             photo = Convert.ToBase64String(ms.ToArray)
         End Using
-        For k As Integer = 1 To 2
-            Dim p As New Dictionary(Of String, Object) From {{"@k", k}, {"@tp1", a}, {"@tp2", b}, {"@lt", lt.key}, {"@photo", photo}}
+        Dim AddMobile As Action(Of Integer, String) = Sub(k, Foto)
+            Dim p As New Dictionary(Of String, Object) From {{"@k", k}, {"@tp1", a}, {"@tp2", b}, {"@lt", lt.key}, {"@photo", Foto}}
             Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_bewegungen_kopf (key, session_id, belegnr, text, zeit, tp1_key, tp2_key, create_user, create_time, userfield1, userfield2, userfield3, signatur, signaturname) " &
                                                "VALUES (@k, 'S1', 'M' || @k, 'mobil', '2026-12-01 10:00:00', @tp1, @tp2, 'fahrer', '2026-12-01 10:05:00', '', '', '', '', '')", -1, False, False, p)
             Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_bewegungen (bewegungen_kopf_key, session_id, lt_key, tp1_lt, tp2_lt, bemerkung) VALUES (@k, 'S1', @lt, 0, 7, '')", -1, False, False, p)
             Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_photos (bewegungen_kopf_key, session_id, photo) VALUES (@k, 'S1', @photo)", -1, False, False, p)
-        Next
+        End Sub
+        Dim ImportMobile As Action = Sub()
+            Using New DialogAnswerer(Function(d)
+                                         d.Close()
+                                         Return True
+                                     End Function)
+                main.MnumobileimportToolStripMenuItem.PerformClick()
+            End Using
+        End Sub
+        AddMobile(1, photo)
+        AddMobile(2, photo)
         Database.RefreshCountMobileBuchungen()
         Assert.Equal(2, Database.CountMobileBuchungen)
 
-        Using New DialogAnswerer(Function(d)
-                                     d.Close()
-                                     Return True
-                                 End Function)
-            main.MnumobileimportToolStripMenuItem.PerformClick()
-        End Using
+        ImportMobile()
         Assert.Equal(0, Database.CountMobileBuchungen)
         Dim koepfe As DataTable = Database.DBSpecial.GetDataset("SELECT key, create_user FROM bewegungen_kopf ORDER BY key", False).Tables("table")
         Assert.Equal(2, koepfe.Rows.Count)
@@ -255,16 +260,8 @@ Public Class BuchungTests
         Next
 
         ' A photo cut off in transfer undoes the whole run; the mobile booking stays for the next one.
-        Dim q As New Dictionary(Of String, Object) From {{"@tp1", a}, {"@tp2", b}, {"@lt", lt.key}, {"@photo", photo.Substring(0, 10)}}
-        Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_bewegungen_kopf (key, session_id, zeit, tp1_key, tp2_key, create_time) VALUES (3, 'S1', '2026-12-02 10:00:00', @tp1, @tp2, '2026-12-02 10:05:00')", -1, False, False, q)
-        Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_bewegungen (bewegungen_kopf_key, session_id, lt_key, tp1_lt, tp2_lt) VALUES (3, 'S1', @lt, 0, 7)", -1, False, False, q)
-        Database.DBSpecial.ExecuteNonQuery("INSERT INTO mobil_photos (bewegungen_kopf_key, session_id, photo) VALUES (3, 'S1', @photo)", -1, False, False, q)
-        Using New DialogAnswerer(Function(d)
-                                     d.Close()
-                                     Return True
-                                 End Function)
-            main.MnumobileimportToolStripMenuItem.PerformClick()
-        End Using
+        AddMobile(3, photo.Substring(0, 10))
+        ImportMobile()
         Assert.Equal(1, Database.CountMobileBuchungen)
         Assert.Equal(2, CountKoepfe())
     End Sub
